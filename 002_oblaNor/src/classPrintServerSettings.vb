@@ -85,3 +85,9 @@ Public Class classPrintServerSettingsSerialize
     End Sub
 
 End Class
+
+Public Class classPrintServerGeneral
+End Class
+
+Public Class class_PrintServerScreenPosition
+End Class

@@ -6,7 +6,7 @@ Module modDataBase
     ''' GeneralSettings and saves it to Filiale.xml.
     ''' </summary>
     Public classFilialeSettings As New classFilialeSerialize
-    Public myConnectionString As String = "Server=203.0.113.10;Database=pwwebshop;Uid=<DB_USER>; Password=<DB_PASSWORD>"
+    Public myConnectionString As String = If(System.Configuration.ConfigurationManager.AppSettings("myConnectionString"), "Server=203.0.113.10;Database=pwwebshop;Uid=<DB_USER>; Password=<DB_PASSWORD>")
     Public MaxFilialen As Integer
 
     Public dv As DataView
@@ -111,6 +111,17 @@ Module modDataBase
                             classFilialeSettings.GeneralSettings.InvoiceXML = reader("InvoiceXML").ToString
 
                             classFilialeSettings.GeneralSettings.BoxID = reader("BoxID").ToString
+                            classFilialeSettings.GeneralSettings.Abholtext = reader("Abholtext").ToString
+                            classFilialeSettings.GeneralSettings.Hinweistext = reader("Hinweistext").ToString
+                            classFilialeSettings.GeneralSettings.Vat = reader("Vat")
+                            classFilialeSettings.GeneralSettings.AutomatischeBildverbesserung = reader("AutomatischeBildverbesserung")
+                            classFilialeSettings.GeneralSettings.Postversand = reader("Postversand")
+                            classFilialeSettings.GeneralSettings.VersandkostenDefaultBetrag = reader("VersandkostenDefaultBetrag")
+                            classFilialeSettings.GeneralSettings.VersandShopId = reader("VersandShopId").ToString
+                            classFilialeSettings.GeneralSettings.VersandFilialeID = reader("VersandFilialeID").ToString
+                            classFilialeSettings.GeneralSettings.RabattErstbestellung = reader("RabattErstbestellung")
+                            classFilialeSettings.GeneralSettings.RabattHinweistext = reader("RabattHinweistext").ToString
+                            classFilialeSettings.GeneralSettings.AktionText = reader("AktionText").ToString
 
                             ' The file is saved from the first matching row and the loop exits.
                             ' With no matching row nothing is saved, and the shared settings keep
@@ -192,6 +203,9 @@ Module modDataBase
                                     Zeile = Zeile & """ Quantity3=""" & productReader("Menge3").ToString
                                     Zeile = Zeile & """ Price3=""" & productReader("Staffelpreis3").ToString
                                     Zeile = Zeile & """ ftpID1=""" & productReader("ProduktID").ToString
+                                    Zeile = Zeile & """ InterneProduktID=""" & productReader("ProduktID").ToString
+                                    Zeile = Zeile & """ Versandkostengruppe=""" & productReader("Versandkostengruppe").ToString
+                                    Zeile = Zeile & """ Crop=""" & productReader("Crop").ToString
                                     Zeile = Zeile & """ ftpID2="""
                                     Zeile = Zeile & """ Quality=""" & productReader("Quality").ToString
                                     Zeile = Zeile & """/>"
@@ -210,6 +224,7 @@ Module modDataBase
                             Zeile = Zeile & """ ArticleCode="""
                             Zeile = Zeile & """ Price=""" & reader("Indexpreis").ToString
                             Zeile = Zeile & """ FollowIndexPrice=""" & reader("IndexPreisFolgeIndex").ToString
+                            Zeile = Zeile & """ IndexNoThumbs=""" & reader("IndexNoThumbs").ToString
                             Zeile = Zeile & """/>"
                             objStreamWriter.WriteLine(Zeile)
 
@@ -248,6 +263,62 @@ Module modDataBase
             MsgBox("Es wurden keine Produkte gefunden. Die Software wird beendet!")
             End
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes .\pwProductKategorie.xml: every product of the branch with its product group and
+    ''' category, ordered so that groups and categories stand together.
+    ''' </summary>
+    Public Sub WritePriceProductKategorieXML(ByVal ShopId As Long, ByVal Filiale As String)
+        Try
+            Dim Sql As String = "SELECT * FROM produkte Where ShopID=@ShopID and FilialeID=@FilialeID ORDER BY Produktgruppe, Kategorie, ProduktID"
+            Using connection As New MySqlConnection(myConnectionString), writer = Xml.XmlWriter.Create(".\pwProductKategorie.xml")
+                Dim command = New MySqlCommand(Sql, connection)
+                command.Parameters.AddWithValue("@ShopID", ShopId)
+                command.Parameters.AddWithValue("@FilialeID", If(Filiale, ""))
+                connection.Open()
+                writer.WriteStartElement("Produkte")
+                Using reader = command.ExecuteReader()
+                    While reader.Read
+                        writer.WriteStartElement("Produkt")
+                        writer.WriteAttributeString("Produktgruppe", reader("Produktgruppe").ToString)
+                        writer.WriteAttributeString("Kategorie", reader("Kategorie").ToString)
+                        writer.WriteAttributeString("ProduktName", reader("ProduktName").ToString)
+                        writer.WriteAttributeString("InterneProduktID", reader("ProduktID").ToString)
+                        writer.WriteEndElement()
+                    End While
+                End Using
+                writer.WriteEndElement()
+            End Using
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "WritePriceProductKategorieXML", LogType.Exception, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes .\pwVersandkostengruppe.xml: the shop's shipping groups and their costs.
+    ''' </summary>
+    Public Sub WriteVersandkostengruppeXML(ByVal ShopId As Long)
+        Try
+            Dim Sql As String = "SELECT * FROM versandkostengruppe Where ShopID=@ShopID"
+            Using connection As New MySqlConnection(myConnectionString), writer = Xml.XmlWriter.Create(".\pwVersandkostengruppe.xml")
+                Dim command = New MySqlCommand(Sql, connection)
+                command.Parameters.AddWithValue("@ShopID", ShopId)
+                connection.Open()
+                writer.WriteStartElement("Versandkostengruppe")
+                Using reader = command.ExecuteReader()
+                    While reader.Read
+                        writer.WriteStartElement("Versandkosten")
+                        writer.WriteAttributeString("VersandkostenID", reader("VersandkostenID").ToString)
+                        writer.WriteAttributeString("VersandkostenBetrag", reader("VersandkostenBetrag").ToString)
+                        writer.WriteEndElement()
+                    End While
+                End Using
+                writer.WriteEndElement()
+            End Using
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "WriteVersandkostengruppeXML", LogType.Exception, ex.ToString)
+        End Try
     End Sub
 
     Public Function GetAuftragsnummer(ByVal ShopID As Long, ByVal FilialeID As String, ByVal Size As Double) As Long
@@ -313,6 +384,21 @@ Module modDataBase
 
         Return LastID
     End Function
+
+    ''' <summary>
+    ''' Like InsertInDatabase, for the log itself: a failure is swallowed, since logging it would
+    ''' call this again.
+    ''' </summary>
+    Public Sub InsertInLogDatabase(ByVal myInsertQuery As String)
+        Try
+            Using myConnection As New MySqlConnection(myConnectionString)
+                Dim myCommand As New MySqlCommand(myInsertQuery, myConnection)
+                myConnection.Open()
+                myCommand.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+        End Try
+    End Sub
 
     Public Function GetNextOrderFromDB(ByRef FTPVerzeichnis As String, ByRef OrderSize As Integer, ByRef Auftragsnummer As Long, ByVal pShopID As Long, ByVal pfiliale As String) As Boolean
         Dim AllesOK As Boolean = False

@@ -26,7 +26,7 @@ Module modLogDB
 
             sqlString = "INSERT INTO ExceptionLog (Programm, Funktion, logType, Message,Datum ) " & _
                         "Values ( '" & Programm & "', '" & Funktion & "', '" & logType & "', '" & Message & "', '" & Datum & "'  )"
-            InsertInDatabase(sqlString)
+            InsertInLogDatabase(sqlString)
         Catch ex As Exception
 
         End Try

@@ -226,4 +226,38 @@ Module modPrepareConnection
         Return Retval
 
     End Function
+    ''' <summary>
+    ''' Fetches every file of the server folder named like the version (URL from PWFtpSettings.xml,
+    ''' e.g. ftp://host/10_1.0.18/) into the program folder. Start itself cannot be overwritten while it
+    ''' runs, so start.exe arrives as start_neu.exe, which ImageClient swaps in at its start. False when
+    ''' the listing or any file fails.
+    ''' </summary>
+    Public Function DownloadSoftware(ByVal Version As String) As Boolean
+        Dim Url As String
+        Dim Dateien As String()
+        DownloadSoftware = False
+        Try
+            classFtpInternalSettings.LoadOptions(ApplicationLocalDataPath & "PWFtpSettings.xml")
+            Url = classFtpInternalSettings.URL & Version & "/"
+            Dim request As System.Net.FtpWebRequest = CType(System.Net.WebRequest.Create(Url), System.Net.FtpWebRequest)
+            request.Credentials = New System.Net.NetworkCredential(classFtpInternalSettings.User, classFtpInternalSettings.Password)
+            request.Method = System.Net.WebRequestMethods.Ftp.ListDirectory
+            Using reader As New StreamReader(request.GetResponse().GetResponseStream())
+                Dateien = reader.ReadToEnd().Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            End Using
+            If Dateien.Length = 0 Then Exit Function
+            Dim client As New System.Net.WebClient
+            client.Credentials = request.Credentials
+            For Each Datei As String In Dateien
+                If Datei.ToLower = "start.exe" Then
+                    client.DownloadFile(Url & Datei, AppPath & "start_neu.exe")
+                Else
+                    client.DownloadFile(Url & Datei, AppPath & Datei)
+                End If
+            Next
+            DownloadSoftware = True
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "DownloadSoftware", LogType.Exception, ex.ToString)
+        End Try
+    End Function
 End Module

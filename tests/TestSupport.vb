@@ -1,0 +1,50 @@
+Imports System.IO
+Imports MySql.Data.MySqlClient
+Imports Xunit
+
+' The tests share one database, one FTP server and the programs' current-folder files.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>Helpers of the tests: the seeded database, a scratch folder, the built programs.</summary>
+Public Module TestSupport
+    Public ReadOnly ConnectionString As String = Configuration.ConfigurationManager.AppSettings("myConnectionString")
+    Public ReadOnly OutDir As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "out"))
+
+    Public Function Scalar(ByVal sql As String) As Object
+        Using connection As New MySqlConnection(ConnectionString)
+            connection.Open()
+            Return New MySqlCommand(sql, connection).ExecuteScalar()
+        End Using
+    End Function
+
+    Public Sub Execute(ByVal sql As String)
+        Using connection As New MySqlConnection(ConnectionString)
+            connection.Open()
+            Call New MySqlCommand(sql, connection).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A new empty folder made the current one, as the programs read and write ".\".</summary>
+    Public Function ScratchFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "pwtest_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Environment.CurrentDirectory = folder
+        Return folder
+    End Function
+
+    ''' <summary>Starts a built program under Mono in the given folder, as the README starts it.</summary>
+    Public Function StartProgram(ByVal exe As String, ByVal arguments As String, ByVal folder As String) As Process
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, exe) & """ " & arguments)
+        info.WorkingDirectory = folder
+        info.UseShellExecute = False
+        info.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(info)
+    End Function
+
+    ''' <summary>Presses a key in the focused window of the display, as a user answers a message box.</summary>
+    Public Sub PressKey(ByVal key As String)
+        Using p = Process.Start(New ProcessStartInfo("xdotool", "key " & key) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+    End Sub
+End Module
