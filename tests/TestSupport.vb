@@ -8,7 +8,7 @@ Imports Xunit
 ''' <summary>Helpers of the tests: the seeded database, a scratch folder, the built programs.</summary>
 Public Module TestSupport
     Public ReadOnly ConnectionString As String = Configuration.ConfigurationManager.AppSettings("myConnectionString")
-    Public ReadOnly OutDir As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "out"))
+    Public ReadOnly OutDir As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "out"))
 
     Public Function Scalar(ByVal sql As String) As Object
         Using connection As New MySqlConnection(ConnectionString)
@@ -34,11 +34,33 @@ Public Module TestSupport
 
     ''' <summary>Starts a built program under Mono in the given folder, as the README starts it.</summary>
     Public Function StartProgram(ByVal exe As String, ByVal arguments As String, ByVal folder As String) As Process
-        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(OutDir, exe) & """ " & arguments)
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(folder, exe) & """ " & arguments)
         info.WorkingDirectory = folder
         info.UseShellExecute = False
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Return Process.Start(info)
+    End Function
+
+    ''' <summary>A scratch folder holding a copy of the built programs, whose .config names another database.</summary>
+    Public Function CopyOfPrograms(ByVal connectionString As String) As String
+        Dim folder = ScratchFolder()
+        For Each file In Directory.GetFiles(OutDir)
+            If file.EndsWith(".dll") OrElse file.EndsWith(".exe") OrElse file.EndsWith("PWFtpSettings.xml") Then System.IO.File.Copy(file, Path.Combine(folder, Path.GetFileName(file)))
+        Next
+        For Each exe In Directory.GetFiles(folder, "*.exe")
+            System.IO.File.WriteAllText(exe & ".config", System.IO.File.ReadAllText(Path.Combine(OutDir, "Start.exe.config")).Replace(Configuration.ConfigurationManager.AppSettings("myConnectionString"), connectionString))
+        Next
+        Return folder
+    End Function
+
+    ''' <summary>Answers each message box the program shows with Return until it ends; False if it does not end.</summary>
+    Public Function AnswerUntilExit(ByVal program As Process, ByVal seconds As Integer) As Boolean
+        For i = 1 To seconds
+            If program.WaitForExit(1000) Then Return True
+            PressKey("Return")
+        Next
+        program.Kill()
+        Return False
     End Function
 
     ''' <summary>Presses a key in the focused window of the display, as a user answers a message box.</summary>
