@@ -58,7 +58,7 @@ Public Class StartTests
         For Each name In {"Filiale.xml", "pwProductKategorie.xml", "pwVersandkostengruppe.xml", "pwPriceProducts.xml"}
             File.Delete(Path.Combine(OutDir, name))
         Next
-        Dim program = StartProgram("Start.exe", "", OutDir)
+        Dim program = StartProgram("start.exe", "", OutDir)
         Assert.True(program.WaitForExit(60000))
         Assert.True(File.Exists(Path.Combine(OutDir, "pwPriceProducts.xml")))
         Using pgrep = Process.Start(New ProcessStartInfo("pgrep", "-f ""ImageClient.exe 1$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
@@ -71,7 +71,7 @@ Public Class StartTests
     <Fact>
     Public Sub StartWithoutDatabaseShowsTheNoConnectionMessageAndEnds()
         Dim folder = CopyOfPrograms("Server=127.0.0.1;Port=1;Database=pwwebshop;Uid=x;Password=x;Connection Timeout=2")
-        Dim program = StartProgram("Start.exe", "", folder)
+        Dim program = StartProgram("start.exe", "", folder)
         Threading.Thread.Sleep(5000)
         Assert.True(AnswerUntilExit(program, 30))
         Assert.False(File.Exists(Path.Combine(folder, "Filiale.xml")))

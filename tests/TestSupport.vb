@@ -48,7 +48,7 @@ Public Module TestSupport
             If file.EndsWith(".dll") OrElse file.EndsWith(".exe") OrElse file.EndsWith("PWFtpSettings.xml") Then System.IO.File.Copy(file, Path.Combine(folder, Path.GetFileName(file)))
         Next
         For Each exe In Directory.GetFiles(folder, "*.exe")
-            System.IO.File.WriteAllText(exe & ".config", System.IO.File.ReadAllText(Path.Combine(OutDir, "Start.exe.config")).Replace(Configuration.ConfigurationManager.AppSettings("myConnectionString"), connectionString))
+            System.IO.File.WriteAllText(exe & ".config", System.IO.File.ReadAllText(Path.Combine(OutDir, "start.exe.config")).Replace(Configuration.ConfigurationManager.AppSettings("myConnectionString"), connectionString))
         Next
         Return folder
     End Function

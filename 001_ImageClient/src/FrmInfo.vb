@@ -215,7 +215,7 @@ Public Class FrmInfo
         Dim I As Integer = FreeFile()
         Try
             Me.lstAGB.Items.Clear()
-            FileOpen(I, AppPath() + "agb.txt", OpenMode.Input, OpenAccess.Default, OpenShare.Default)
+            FileOpen(I, AppPath + "agb.txt", OpenMode.Input, OpenAccess.Default, OpenShare.Default)
             Do
                 Me.lstAGB.Items.Add(LineInput(I))
             Loop Until EOF(I)

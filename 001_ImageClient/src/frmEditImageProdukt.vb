@@ -618,6 +618,11 @@ Public Class frmEditImageProdukt
         End Try
     End Sub
 
+    Private Sub mPicDim_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        old_e = e.Location
+        mOldCursor = CType(sender, Control).Cursor
+    End Sub
+
     Private Sub mPicDim_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Try
             Dim cntrl As Control

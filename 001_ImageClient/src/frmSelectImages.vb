@@ -90,7 +90,7 @@ Public Class frmSelectImages
             SetClientText(Me.cmdDeselectAll.Text, "/ClientText/Client/SelectDeselect")
             SetClientText(Me.cmdGotoBestellung.Text, "/ClientText/Client/SelectContinue")
             ' The fit check box is shown only when own formats are allowed.
-            If classCustomerSettings.AllowOwnFormatInService = False Then
+            If classKioskSettings.GeneralSettings.MainFlags.FitFill = False Then
                 chkFit.Visible = False
             End If
         Catch
@@ -993,7 +993,7 @@ Public Class frmSelectImages
                 CallRecursive(Me.ExplorerTree, aktOrdner)
                 panelProgress.BringToFront()
                 If IsNothing(aktOrdner) Then
-                    aktOrdner = "C:\"
+                    aktOrdner = IO.Path.GetPathRoot(AppPath)
                 End If
                 FillThumbnail(aktOrdner)
                 MainExeptionLog("CallRecursive", " fertig ")

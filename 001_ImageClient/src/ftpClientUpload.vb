@@ -41,7 +41,7 @@ Public Class ftpClientUpload
 
         Try
             Try
-                If IsNothing(docClientText) Then docClientText.Load(".\pwClientText.xml")
+                If IsNothing(docClientText.DocumentElement) Then docClientText.Load(".\pwClientText.xml")
             Catch ex As Exception
 
             End Try
@@ -372,7 +372,7 @@ Public Class ftpClientUpload
                         LogDB("pwStartBilderOffline Foto Service Daldanor", "UpLoadKioskOrder :", LogType.Programmfehler, "Auftragsdatei fehlt. Übertragung wurde abgebrochen.")
                         Exit Function
                     Else
-                        If classPwOrderXml.ReadPwOrderXml(ApplicationLocalDataPath & "order\pw_OrderInfo.xml", "") Then
+                        If classPwOrderXml.ReadPwOrderXml(ApplicationLocalDataPath & "Order\pw_OrderInfo.xml", "") Then
                             OrderID = classPwOrderXml.PWOrderInfo.OrdernumberDB
                         Else
                             strText = "Die Übertragung wurde abgebrochen. Fehlercode 102"

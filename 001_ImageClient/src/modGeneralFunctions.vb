@@ -9,6 +9,8 @@ Module modGeneralFunctions
     Public gSurface As Integer
     Public AppPath As String = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
     Public classCustomerInternalSettings As New SerialCustomerPWSettings
+    Public classGeneralInternalSettings As New SerialGeneralPWSettings
+    Public classKioskSettings As New KioskSettings
     Public classXMLPath As New XMLSettingPath
     Public aktOrdner As String
     Public gInvoiceName As String

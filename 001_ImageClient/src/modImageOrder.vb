@@ -248,7 +248,7 @@ Module modImageOrder
         Application.DoEvents()
         Try
             gInvoiceName = classFilialeSettings.GeneralSettings.InvoiceXML
-            aktOrdner = "C:\"
+            aktOrdner = IO.Path.GetPathRoot(AppPath)
             ' A Nothing ImagePath throws here, and the outer Catch then also skips the discount
             ' reset below. aktOrdner stays "C:\" in that case.
             If classCustomerInternalSettings.CustomerSettings.ImagePath.Length > 0 Then

@@ -21,5 +21,10 @@ Module modGlobals
     ''' </summary>
     Public gHeaderBackColorColor As Color = Color.FromArgb(255, 191, 12, 12)
     Public OnlyStarnberg As Boolean = True
+    Public ApplicationLocalDataPath As String = ".\"
+    ''' <summary>
+    ''' Keep this lowercase, because SetClientText compares it with lowercased attribute values.
+    ''' </summary>
+    Public SelectedLanguage As String = "de"
 
 End Module

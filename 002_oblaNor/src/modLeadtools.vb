@@ -118,7 +118,7 @@ Module modLeadtools
     End Sub
 
 
-    Public Function LeadSaveStamp(ByVal leadImage As Leadtools.RasterImage, ByVal sfilename As String) As Boolean
+    Public Function LeadSaveStamp(ByVal leadImage As Leadtools.RasterImage, ByVal sfilename As String, ByVal Qualitätsfaktor As Integer) As Boolean
         Dim codecs As Leadtools.Codecs.RasterCodecs = New RasterCodecs()
         Try
             codecs.Options.Jpeg.Save.SaveWithStamp = True
@@ -127,7 +127,7 @@ Module modLeadtools
             codecs.Options.Jpeg.Save.StampHeight = 140
             codecs.Options.Jpeg.Save.StampWidth = 140
             codecs.Options.Jpeg.Save.StampBitsPerPixel = 24
-            codecs.Options.Jpeg.Save.QualityFactor = 2
+            codecs.Options.Jpeg.Save.QualityFactor = Qualitätsfaktor
 
             codecs.Save(leadImage, sfilename, Leadtools.RasterImageFormat.Jpeg, 24)
         Catch ex As Exception

@@ -19,6 +19,19 @@ Module modPrepareConnection
     ''' </summary>
     Public SendedOrder(MAXNOPWORDERS) As String
     Public MaxSendedOrders As Integer = 0
+    ''' <summary>
+    ''' Set by "Übertragung abbrechen"; the upload loops and UploadFile stop when they see it.
+    ''' </summary>
+    Public gblnEndProgramm As Boolean = False
+    ''' <summary>
+    ''' Bytes sent so far, added to by UploadFile; the upload form's timer shows speed and time left from it.
+    ''' </summary>
+    Public gDblOrderSize As Double = 0
+    Public Slash As String = "/"
+    ''' <summary>
+    ''' Shrinks the order's images to their MaxImageSize before the upload (ftpClientUpload.DoResizeImages).
+    ''' </summary>
+    Public OnlyDradavex As Boolean = False
 
 #Region "Testen, ob der Auftrag schon verarbeitet wurde"
     Private Function OrderWasSend(ByVal OrderPath As String) As Boolean
@@ -243,5 +256,107 @@ Module modPrepareConnection
     End Function
 #End Region
 
+#Region "FTP"
+    Private Function FtpRequest(ByVal Url As String, ByVal Method As String) As System.Net.FtpWebRequest
+        Dim request As System.Net.FtpWebRequest = CType(System.Net.WebRequest.Create(Url), System.Net.FtpWebRequest)
+        request.Credentials = New System.Net.NetworkCredential(classFtpInternalSettings.User, classFtpInternalSettings.Password)
+        request.Method = Method
+        Return request
+    End Function
+
+    Public Function ConnectToFtpServer() As Boolean
+        ConnectToFtpServer = False
+        Try
+            FtpRequest(classFtpInternalSettings.URL, System.Net.WebRequestMethods.Ftp.ListDirectory).GetResponse().Close()
+            ConnectToFtpServer = True
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "ConnectToFtpServer", LogType.Exception, ex.ToString)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Creates FtpDir (e.g. "orders/4711") under the settings' URL one folder at a time, joined with
+    ''' strSlash. True when the folder can be listed afterwards, also when it existed already.
+    ''' </summary>
+    Public Function CreateFtpDirectory(ByVal strSlash As String, ByVal FtpDir As String, ByVal LocalDir As String) As Boolean
+        Dim Pfad As String = ""
+        CreateFtpDirectory = False
+        For Each Teil As String In FtpDir.Split("/"c)
+            If Pfad.Length > 0 Then Pfad &= strSlash
+            Pfad &= Teil
+            Try
+                FtpRequest(classFtpInternalSettings.URL & Pfad, System.Net.WebRequestMethods.Ftp.MakeDirectory).GetResponse().Close()
+            Catch ex As Exception
+                ' An existing folder fails here too; the listing below decides.
+            End Try
+        Next
+        Try
+            FtpRequest(classFtpInternalSettings.URL & Pfad, System.Net.WebRequestMethods.Ftp.ListDirectory).GetResponse().Close()
+            CreateFtpDirectory = True
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "CreateFtpDirectory", LogType.Exception, ex.ToString)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Sends LocalFile as Url/FtpFileName in FtpBufferSize blocks, adding each block to gDblOrderSize.
+    ''' gblnEndProgramm aborts the transfer and returns False.
+    ''' </summary>
+    Public Function UploadFile(ByVal LocalFile As String, ByVal Url As String, ByVal FtpFileName As String) As Boolean
+        Dim buffer(FtpBufferSize - 1) As Byte
+        Dim n As Integer
+        UploadFile = False
+        Try
+            Dim request As System.Net.FtpWebRequest = FtpRequest(Url & "/" & FtpFileName, System.Net.WebRequestMethods.Ftp.UploadFile)
+            Using fs As New FileStream(LocalFile, FileMode.Open, FileAccess.Read)
+                Using ftpStream As Stream = request.GetRequestStream()
+                    n = fs.Read(buffer, 0, FtpBufferSize)
+                    While n > 0
+                        If gblnEndProgramm Then
+                            request.Abort()
+                            Exit Function
+                        End If
+                        ftpStream.Write(buffer, 0, n)
+                        gDblOrderSize += n
+                        n = fs.Read(buffer, 0, FtpBufferSize)
+                    End While
+                End Using
+            End Using
+            request.GetResponse().Close()
+            UploadFile = True
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "UploadFile", LogType.Exception, ex.ToString)
+        End Try
+    End Function
+
+    Public Function RenameFTP(ByVal Url As String, ByVal OldName As String, ByVal NewName As String) As Boolean
+        RenameFTP = False
+        Try
+            Dim request As System.Net.FtpWebRequest = FtpRequest(Url & "/" & OldName, System.Net.WebRequestMethods.Ftp.Rename)
+            request.RenameTo = NewName
+            request.GetResponse().Close()
+            RenameFTP = True
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "RenameFTP", LogType.Exception, ex.ToString)
+        End Try
+    End Function
+#End Region
+
+#Region "Mail"
+    ''' <summary>
+    ''' Mails Betreff and Text to the branch's own address from Filiale.xml, through the SMTP server in
+    ''' PWFtpSettings.xml. Zusatz is appended to the subject.
+    ''' </summary>
+    Public Sub SendErrorMail(ByVal Betreff As String, ByVal Text As String, ByVal Zusatz As String)
+        Try
+            If classFilialeSettings.GeneralSettings.eMail = "" Then classFilialeSettings.LoadOptions(ApplicationLocalDataPath & "Filiale.xml")
+            Dim Mail As New System.Net.Mail.MailMessage(classFilialeSettings.GeneralSettings.eMail, classFilialeSettings.GeneralSettings.eMail, Betreff & Zusatz, Text)
+            Dim Smtp As New System.Net.Mail.SmtpClient(classFtpInternalSettings.SmtpHost, classFtpInternalSettings.SmtpPort)
+            Smtp.Send(Mail)
+        Catch ex As Exception
+            LogDB("pwStartBilderOffline Foto Service Daldanor", "SendErrorMail", LogType.Exception, ex.ToString)
+        End Try
+    End Sub
+#End Region
 
 End Module
