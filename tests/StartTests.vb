@@ -61,11 +61,9 @@ Public Class StartTests
         Dim program = StartProgram("start.exe", "", OutDir)
         Assert.True(program.WaitForExit(60000))
         Assert.True(File.Exists(Path.Combine(OutDir, "pwPriceProducts.xml")))
-        Using pgrep = Process.Start(New ProcessStartInfo("pgrep", "-f ""ImageClient.exe 1$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim found = pgrep.StandardOutput.ReadToEnd().Trim()
-            Assert.NotEqual("", found)
-            Process.GetProcessById(CInt(found.Split(ChrW(10))(0))).Kill()
-        End Using
+        Dim client = RunningProgram("ImageClient.exe 1$", OutDir)
+        Assert.NotNull(client)
+        client.Kill()
     End Sub
 
     <Fact>
@@ -76,6 +74,20 @@ Public Class StartTests
         Assert.True(AnswerUntilExit(program, 30))
         Assert.False(File.Exists(Path.Combine(folder, "Filiale.xml")))
         Assert.False(File.Exists(Path.Combine(folder, "pwPriceProducts.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutProductsShowsItsMessageAndEndsWithoutImageClient()
+        Execute("UPDATE produkte SET FilialeID='Renrotra-' WHERE FilialeID='Renrotra'")
+        Try
+            Dim folder = CopyOfPrograms(ConnectionString)
+            Dim program = StartProgram("start.exe", "", folder)
+            Assert.True(AnswerUntilExit(program, 30))
+            Assert.Null(RunningProgram("ImageClient.exe", folder))
+            Assert.DoesNotContain("<product", File.ReadAllText(Path.Combine(folder, "pwPriceProducts.xml")))
+        Finally
+            Execute("UPDATE produkte SET FilialeID='Renrotra' WHERE FilialeID='Renrotra-'")
+        End Try
     End Sub
 
     <Fact>

@@ -63,6 +63,18 @@ Public Module TestSupport
         Return False
     End Function
 
+    ''' <summary>The process running the given program with the given folder as its current one, or Nothing.</summary>
+    Public Function RunningProgram(ByVal commandLine As String, ByVal folder As String) As Process
+        Using pgrep = Process.Start(New ProcessStartInfo("pgrep", "-f """ & commandLine & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            For Each id In pgrep.StandardOutput.ReadToEnd().Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+                Using readlink = Process.Start(New ProcessStartInfo("readlink", "/proc/" & id & "/cwd") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    If readlink.StandardOutput.ReadToEnd().Trim() = Path.GetFullPath(folder).TrimEnd("/"c) Then Return Process.GetProcessById(CInt(id))
+                End Using
+            Next
+        End Using
+        Return Nothing
+    End Function
+
     ''' <summary>Presses a key in the focused window of the display, as a user answers a message box.</summary>
     Public Sub PressKey(ByVal key As String)
         Using p = Process.Start(New ProcessStartInfo("xdotool", "key " & key) With {.UseShellExecute = False})
