@@ -68,7 +68,7 @@ Namespace Global.Leadtools.Codecs
                         fit = New Size(Math.Max(1, CInt(img.Width * scale)), Math.Max(1, CInt(img.Height * scale)))
                     End If
                     Dim canvas As Size = If(options.ForceSize, New Size(w, h), fit)
-                    Dim bmp As New Bitmap(canvas.Width, canvas.Height, PixelFormat.Format24bppRgb)
+                    Dim bmp As New Bitmap(canvas.Width, canvas.Height, RasterImage.Pixels)
                     Using g As Graphics = Graphics.FromImage(bmp)
                         g.InterpolationMode = If(options.Resample, InterpolationMode.HighQualityBicubic, InterpolationMode.NearestNeighbor)
                         g.DrawImage(img, New Rectangle((canvas.Width - fit.Width) \ 2, (canvas.Height - fit.Height) \ 2, fit.Width, fit.Height))
@@ -76,7 +76,7 @@ Namespace Global.Leadtools.Codecs
                     result = New RasterImage(bmp, Image.GetPixelFormatSize(img.PixelFormat))
                 End Using
             End If
-            ' The pixels stay 24-bit, so no dithering happens; the asked depth is recorded.
+            ' The pixels stay 32-bit, so no dithering happens; the asked depth is recorded.
             If options.BitsPerPixel > 0 Then result.BitsPerPixel = options.BitsPerPixel
             Return result
         End Function
@@ -134,11 +134,12 @@ Namespace Global.Leadtools.Codecs
 
         ' The whole image fitted and centred on a width x height canvas, bands black.
         Private Shared Function MakeStamp(bmp As Bitmap, width As Integer, height As Integer) As Bitmap
-            Dim stamp As New Bitmap(width, height, PixelFormat.Format24bppRgb)
+            Dim stamp As New Bitmap(width, height, RasterImage.Pixels)
             Dim scale As Double = Math.Min(width / bmp.Width, height / bmp.Height)
             Dim w As Integer = Math.Max(1, CInt(bmp.Width * scale))
             Dim h As Integer = Math.Max(1, CInt(bmp.Height * scale))
             Using g As Graphics = Graphics.FromImage(stamp)
+                g.Clear(Color.Black)
                 g.InterpolationMode = InterpolationMode.HighQualityBicubic
                 g.DrawImage(bmp, New Rectangle((width - w) \ 2, (height - h) \ 2, w, h))
             End Using

@@ -10,12 +10,7 @@ Namespace Global.Leadtools.ImageProcessing.Color
         Public Property Brightness As Integer
 
         Public Overrides Sub Run(image As RasterImage)
-            Dim shift As Double = Brightness * 255 / 1000
-            image.ChangePixels(Sub(p, i)
-                                   For c As Integer = i To i + 2
-                                       p(c) = RasterImage.Clamp(p(c) + shift)
-                                   Next
-                               End Sub)
+            image.MapChannels(Function(v) v + Brightness * 255 / 1000)
         End Sub
     End Class
 
@@ -30,11 +25,7 @@ Namespace Global.Leadtools.ImageProcessing.Color
 
         Public Overrides Sub Run(image As RasterImage)
             Dim factor As Double = If(Contrast < 0, 1 + Contrast / 1000, 1000 / Math.Max(1, 1000 - Contrast))
-            image.ChangePixels(Sub(p, i)
-                                   For c As Integer = i To i + 2
-                                       p(c) = RasterImage.Clamp(128 + (p(c) - 128) * factor)
-                                   Next
-                               End Sub)
+            image.MapChannels(Function(v) 128 + (v - 128) * factor)
         End Sub
     End Class
 
@@ -62,15 +53,22 @@ Namespace Global.Leadtools.ImageProcessing.Color
         Public Property Luminance As Boolean
 
         Public Overrides Sub Run(image As RasterImage)
+            ' Factors for each channel by brightness 0 to 255.
+            Dim fb(255), fg(255), fr(255) As Double
+            For v As Integer = 0 To 255
+                Dim l As Double = v / 255
+                Dim ws As Double = (1 - l) * (1 - l)
+                Dim wm As Double = 2 * l * (1 - l)
+                Dim wh As Double = l * l
+                fb(v) = 1 + (ws * [Shadows].Blue + wm * MidTone.Blue + wh * HighLight.Blue) / 100
+                fg(v) = 1 + (ws * [Shadows].Green + wm * MidTone.Green + wh * HighLight.Green) / 100
+                fr(v) = 1 + (ws * [Shadows].Red + wm * MidTone.Red + wh * HighLight.Red) / 100
+            Next
             image.ChangePixels(Sub(p, i)
-                                   Dim before As Double = 0.114 * p(i) + 0.587 * p(i + 1) + 0.299 * p(i + 2)
-                                   Dim l As Double = before / 255
-                                   Dim ws As Double = (1 - l) * (1 - l)
-                                   Dim wm As Double = 2 * l * (1 - l)
-                                   Dim wh As Double = l * l
-                                   Dim b As Double = p(i) * (1 + (ws * [Shadows].Blue + wm * MidTone.Blue + wh * HighLight.Blue) / 100)
-                                   Dim g As Double = p(i + 1) * (1 + (ws * [Shadows].Green + wm * MidTone.Green + wh * HighLight.Green) / 100)
-                                   Dim r As Double = p(i + 2) * (1 + (ws * [Shadows].Red + wm * MidTone.Red + wh * HighLight.Red) / 100)
+                                   Dim before As Integer = RasterImage.Brightness(p, i)
+                                   Dim b As Double = p(i) * fb(before)
+                                   Dim g As Double = p(i + 1) * fg(before)
+                                   Dim r As Double = p(i + 2) * fr(before)
                                    Dim after As Double = 0.114 * b + 0.587 * g + 0.299 * r
                                    Dim k As Double = If(Luminance AndAlso after > 0, before / after, 1)
                                    p(i) = RasterImage.Clamp(b * k)

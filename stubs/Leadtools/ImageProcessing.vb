@@ -47,9 +47,9 @@ Namespace Global.Leadtools.ImageProcessing
     Public Class RotateCommand
         Inherits RasterCommand
 
-        Public Property Angle As Integer
-        Public Property Flags As RotateCommandFlags
-        Public Property FillColor As RasterColor
+        Private ReadOnly Angle As Integer
+        Private ReadOnly Flags As RotateCommandFlags
+        Private ReadOnly FillColor As RasterColor
 
         Public Sub New(angle As Integer, flags As RotateCommandFlags, fillColor As RasterColor)
             Me.Angle = angle
@@ -72,7 +72,7 @@ Namespace Global.Leadtools.ImageProcessing
                 newW = CInt(Math.Ceiling(Math.Abs(w * Math.Cos(radians)) + Math.Abs(h * Math.Sin(radians))))
                 newH = CInt(Math.Ceiling(Math.Abs(w * Math.Sin(radians)) + Math.Abs(h * Math.Cos(radians))))
             End If
-            Dim bmp As New Bitmap(newW, newH, PixelFormat.Format24bppRgb)
+            Dim bmp As New Bitmap(newW, newH, RasterImage.Pixels)
             Using g As Graphics = Graphics.FromImage(bmp)
                 g.Clear(FillColor.ToGdiPlusColor())
                 g.InterpolationMode = InterpolationMode.HighQualityBicubic
@@ -103,7 +103,7 @@ Namespace Global.Leadtools.ImageProcessing
         Public Overrides Sub Run(image As RasterImage)
             Dim area As Rectangle = System.Drawing.Rectangle.Intersect(Me.Rectangle, New Rectangle(0, 0, image.Width, image.Height))
             If area.Width <= 0 OrElse area.Height <= 0 Then Throw New ArgumentException("The crop rectangle lies outside the image: " & Me.Rectangle.ToString())
-            image.Replace(image.Bitmap.Clone(area, PixelFormat.Format24bppRgb))
+            image.Replace(image.Bitmap.Clone(area, RasterImage.Pixels))
         End Sub
     End Class
 
@@ -115,7 +115,7 @@ Namespace Global.Leadtools.ImageProcessing
         Inherits RasterCommand
 
         Public Property DestinationImage As RasterImage
-        Public Property Flags As RasterSizeFlags
+        Private ReadOnly Flags As RasterSizeFlags
 
         Public Sub New(destinationImage As RasterImage, flags As RasterSizeFlags)
             Me.DestinationImage = destinationImage
@@ -182,7 +182,7 @@ Namespace Global.Leadtools.ImageProcessing
 
         Public Overrides Sub Run(image As RasterImage)
             image.ChangePixels(Sub(p, i)
-                                   Dim grey As Byte = RasterImage.Clamp(0.114 * p(i) + 0.587 * p(i + 1) + 0.299 * p(i + 2))
+                                   Dim grey As Byte = RasterImage.Brightness(p, i)
                                    p(i) = grey
                                    p(i + 1) = grey
                                    p(i + 2) = grey
@@ -193,8 +193,9 @@ Namespace Global.Leadtools.ImageProcessing
     End Class
 
     ''' <summary>
-    ''' The pixels are held at 24 bits, so a depth of 24 or more only changes the image's
-    ''' description (depth, byte order, no palette); lower depths are not supported.
+    ''' The pixels are held at 32 bits (24 of them colour), so a depth of 24 or more only
+    ''' changes the image's description (depth, byte order, no palette); lower depths are not
+    ''' supported.
     ''' </summary>
     Public Class ColorResolutionCommand
         Inherits RasterCommand

@@ -99,12 +99,14 @@ Namespace Global.Leadtools
     End Structure
 
     ''' <summary>
-    ''' The pixels live in a 24-bit GDI+ bitmap whatever BitsPerPixel says; BitsPerPixel, Order,
-    ''' ViewPerspective and the palette are kept as the image's description.
+    ''' The pixels live in a 32-bit ARGB GDI+ bitmap (libgdiplus mishandles 24-bit ones, for
+    ''' instance in RotateFlip) whatever BitsPerPixel says; BitsPerPixel, Order, ViewPerspective
+    ''' and the palette are kept as the image's description.
     ''' </summary>
     Public Class RasterImage
         Implements IDisposable
 
+        Friend Const Pixels As PixelFormat = PixelFormat.Format32bppArgb
         Friend Bitmap As Bitmap
         Private _bitsPerPixel As Integer
         Private _order As RasterByteOrder = RasterByteOrder.Bgr
@@ -115,7 +117,10 @@ Namespace Global.Leadtools
 
         ' Conventional memory: the image allocates its own pixels (black), userData is not used.
         Public Sub New(flags As RasterMemoryFlags, width As Integer, height As Integer, bitsPerPixel As Integer, order As RasterByteOrder, viewPerspective As RasterViewPerspective, palette As RasterColor(), userData As IntPtr, userDataLength As Long)
-            Me.New(New Bitmap(width, height, PixelFormat.Format24bppRgb), bitsPerPixel)
+            Me.New(New Bitmap(width, height, Pixels), bitsPerPixel)
+            Using g As Graphics = Graphics.FromImage(Bitmap)
+                g.Clear(Color.Black)
+            End Using
             _order = order
             _viewPerspective = viewPerspective
             _palette = palette
@@ -126,9 +131,9 @@ Namespace Global.Leadtools
             _bitsPerPixel = bitsPerPixel
         End Sub
 
-        ' A 24-bit copy that no longer depends on the stream or handle img came from.
+        ' A copy that no longer depends on the stream or handle img came from.
         Friend Shared Function FromImage(img As Image) As RasterImage
-            Dim bmp As New Bitmap(img.Width, img.Height, PixelFormat.Format24bppRgb)
+            Dim bmp As New Bitmap(img.Width, img.Height, Pixels)
             Using g As Graphics = Graphics.FromImage(bmp)
                 g.DrawImage(img, New Rectangle(0, 0, img.Width, img.Height))
             End Using
@@ -184,7 +189,7 @@ Namespace Global.Leadtools
         End Sub
 
         Friend Function Copy() As RasterImage
-            Dim result As New RasterImage(Bitmap.Clone(New Rectangle(0, 0, Width, Height), PixelFormat.Format24bppRgb), _bitsPerPixel)
+            Dim result As New RasterImage(Bitmap.Clone(New Rectangle(0, 0, Width, Height), Pixels), _bitsPerPixel)
             result._order = _order
             result._viewPerspective = _viewPerspective
             result._palette = GetPalette()
@@ -218,21 +223,22 @@ Namespace Global.Leadtools
             OnChanged()
         End Sub
 
-        ' The pixels of area as packed B,G,R bytes, row after row.
+        ' The pixels of area as packed B,G,R,A bytes, row after row. The whole bitmap is locked:
+        ' libgdiplus does not move Scan0 to the corner of a smaller locked rectangle.
         Friend Function ReadArea(area As Rectangle) As Byte()
-            Dim data As BitmapData = Bitmap.LockBits(area, ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb)
-            Dim bytes(area.Width * 3 * area.Height - 1) As Byte
+            Dim data As BitmapData = Bitmap.LockBits(New Rectangle(0, 0, Width, Height), ImageLockMode.ReadOnly, Pixels)
+            Dim bytes(area.Width * 4 * area.Height - 1) As Byte
             For y As Integer = 0 To area.Height - 1
-                Marshal.Copy(IntPtr.Add(data.Scan0, y * data.Stride), bytes, y * area.Width * 3, area.Width * 3)
+                Marshal.Copy(IntPtr.Add(data.Scan0, (area.Y + y) * data.Stride + area.X * 4), bytes, y * area.Width * 4, area.Width * 4)
             Next
             Bitmap.UnlockBits(data)
             Return bytes
         End Function
 
         Friend Sub WriteArea(area As Rectangle, bytes As Byte())
-            Dim data As BitmapData = Bitmap.LockBits(area, ImageLockMode.WriteOnly, PixelFormat.Format24bppRgb)
+            Dim data As BitmapData = Bitmap.LockBits(New Rectangle(0, 0, Width, Height), ImageLockMode.ReadWrite, Pixels)
             For y As Integer = 0 To area.Height - 1
-                Marshal.Copy(bytes, y * area.Width * 3, IntPtr.Add(data.Scan0, y * data.Stride), area.Width * 3)
+                Marshal.Copy(bytes, y * area.Width * 4, IntPtr.Add(data.Scan0, (area.Y + y) * data.Stride + area.X * 4), area.Width * 4)
             Next
             Bitmap.UnlockBits(data)
             OnChanged()
@@ -242,14 +248,35 @@ Namespace Global.Leadtools
         Friend Sub ChangePixels(change As Action(Of Byte(), Integer))
             Dim area As New Rectangle(0, 0, Width, Height)
             Dim bytes As Byte() = ReadArea(area)
-            For i As Integer = 0 To bytes.Length - 3 Step 3
+            For i As Integer = 0 To bytes.Length - 4 Step 4
                 change(bytes, i)
             Next
             WriteArea(area, bytes)
         End Sub
 
+        ' Sets each colour channel value v to map(v), through a table of the 256 possible values.
+        Friend Sub MapChannels(map As Func(Of Integer, Double))
+            Dim table(255) As Byte
+            For v As Integer = 0 To 255
+                table(v) = Clamp(map(v))
+            Next
+            Dim area As New Rectangle(0, 0, Width, Height)
+            Dim bytes As Byte() = ReadArea(area)
+            For i As Integer = 0 To bytes.Length - 1
+                If i Mod 4 <> 3 Then bytes(i) = table(bytes(i))
+            Next
+            WriteArea(area, bytes)
+        End Sub
+
+        ' Grey value of the pixel at i (ITU-R 601 weights).
+        Friend Shared Function Brightness(bytes As Byte(), i As Integer) As Byte
+            Return CByte((29 * bytes(i) + 150 * bytes(i + 1) + 77 * bytes(i + 2) + 128) >> 8)
+        End Function
+
         Friend Shared Function Clamp(value As Double) As Byte
-            Return CByte(Math.Max(0, Math.Min(255, Math.Round(value))))
+            If value <= 0 Then Return 0
+            If value >= 255 Then Return 255
+            Return CByte(value)
         End Function
 
         ' Tolerates a second call.
