@@ -570,7 +570,7 @@ Public Class classpwOrders
                         '========================================
                         strucPWOrderInfo.OrderDate = attrib.Value
 
-                    ElseIf st = "vat" Then
+                    ElseIf st = "vat" Or st = "vatpercent" Then
                         'Vat
                         '========================================
                         strucPWOrderInfo.Vat = attrib.Value

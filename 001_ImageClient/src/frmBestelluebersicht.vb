@@ -10,6 +10,7 @@ Public Class frmBestelluebersicht
     ''' it must not change while the worker is busy.
     ''' </summary>
     Dim aktPWIndexFromGridIndex As Integer = 0
+    Dim aktPWOrderIndexFromGridIndex As Integer = 0
     ''' <summary>
     ''' Once True, timerCreateThumb_Tick and RunWorkerCompleted return at once and the thumbnail
     ''' chain stops. Only an exception in the tick sets it, and nothing here resets it.
@@ -321,13 +322,13 @@ Public Class frmBestelluebersicht
                 MainExeptionLog(Me.Name & " BackgroundWorkerCreateThumb_DoWork pwImagesIndex ungültig", aktPWIndexFromGridIndex.ToString)
                 Return
             End If
-            If pwImagesOrder(aktBGWGridIndex).InternalFullPath.Length = 0 Then
+            If pwImagesOrder(aktPWOrderIndexFromGridIndex).InternalFullPath.Length = 0 Then
                 MainExeptionLog(Me.Name & " BackgroundWorkerCreateThumb_DoWork pwImages(pwImagesIndex).DestinationPath.Length=0", "")
                 Return
             End If
 
             If Not pwImages(aktPWIndexFromGridIndex).ThumbCreated Then
-                CreateThumbnail(aktPWIndexFromGridIndex, pwImagesOrder(aktBGWGridIndex).InternalFullPath)
+                CreateThumbnail(aktPWIndexFromGridIndex, pwImagesOrder(aktPWOrderIndexFromGridIndex).InternalFullPath)
 
             End If
         Catch ex As Exception
@@ -361,25 +362,25 @@ Public Class frmBestelluebersicht
                     Dim px, py As Integer
                     Dim nFactors As Double
 
-                    GetWithHeight(pwImagesOrder(aktBGWGridIndex).Produkt, px, py)
+                    GetWithHeight(pwImagesOrder(aktPWOrderIndexFromGridIndex).Produkt, px, py)
 
 
-                    CalThumbForImageOrder(aktBGWGridIndex)
+                    CalThumbForImageOrder(aktPWOrderIndexFromGridIndex)
 
-                    If pwImagesOrder(aktBGWGridIndex).Fit Then
+                    If pwImagesOrder(aktPWOrderIndexFromGridIndex).Fit Then
                         If pwImages(aktPWIndexFromGridIndex).imThumbnailOrg.Width > pwImages(aktPWIndexFromGridIndex).imThumbnailOrg.Height Then
                             nFactors = 160 / pwImages(aktPWIndexFromGridIndex).imThumbnailOrg.Width
                         Else
                             nFactors = 160 / pwImages(aktPWIndexFromGridIndex).imThumbnailOrg.Height
                         End If
-                        VB_FitImage(pwImagesOrder(aktBGWGridIndex).ImThumbnailPrev, px, py)
+                        VB_FitImage(pwImagesOrder(aktPWOrderIndexFromGridIndex).ImThumbnailPrev, px, py)
                     Else
-                        VB_ImageFill(aktBGWGridIndex, px, py)
+                        VB_ImageFill(aktPWOrderIndexFromGridIndex, px, py)
                     End If
                 Catch
                 End Try
 
-                Cell.Value = pwImagesOrder(aktBGWGridIndex).ImThumbnailPrev
+                Cell.Value = pwImagesOrder(aktPWOrderIndexFromGridIndex).ImThumbnailPrev
             Catch
             End Try
 
@@ -425,6 +426,7 @@ Public Class frmBestelluebersicht
 
                     If Not pwImages(aktPWIndexFromGridIndex).ThumbCreated Then
                         aktBGWGridIndex = index
+                        aktPWOrderIndexFromGridIndex = Cell.Value
                         BackgroundWorkerCreateThumb.RunWorkerAsync()
 
                         Return
@@ -629,15 +631,15 @@ Public Class frmBestelluebersicht
                                             ' File.Copy carries the source attributes over.
                                             ' Resetting them to Normal clears a read-only flag so
                                             ' the copy can be overwritten later.
-                                            File.Copy(pwImages(i).SrcImagePath, ApplicationLocalDataPath & "order\" & FileName, True)
-                                            IO.File.SetAttributes(ApplicationLocalDataPath & "order\" & FileName, FileAttributes.Normal)
+                                            File.Copy(pwImages(i).SrcImagePath, ApplicationLocalDataPath & "Order\" & FileName, True)
+                                            IO.File.SetAttributes(ApplicationLocalDataPath & "Order\" & FileName, FileAttributes.Normal)
                                         Else
                                             Dim codecs1 As RasterCodecs
                                             Dim image1 As RasterImage
                                             codecs1 = New Leadtools.Codecs.RasterCodecs()
                                             image1 = codecs1.Load(pwImages(i).SrcImagePath)
 
-                                            If LeadSaveStamp(image1, ApplicationLocalDataPath & "order\" & FileName, 5) Then
+                                            If LeadSaveStamp(image1, ApplicationLocalDataPath & "Order\" & FileName, 5) Then
 
 
                                             End If
@@ -649,7 +651,7 @@ Public Class frmBestelluebersicht
                                         End If
 
 
-                                        pwImagesOrder(maxImagesOrder).InternalFullPath = ApplicationLocalDataPath & "order\" & FileName
+                                        pwImagesOrder(maxImagesOrder).InternalFullPath = ApplicationLocalDataPath & "Order\" & FileName
                                         pwImagesOrder(maxImagesOrder).InternalFilename = FileName
 
                                         GetDefaultCropArea(maxImagesOrder, px, py)
@@ -1141,25 +1143,25 @@ Public Class frmBestelluebersicht
 
 
                             Cell = gridBestellung.Rows(index).Cells(1)
-                            Cell.Value = pwImagesOrder(index).ImThumbnailPrev
+                            Cell.Value = pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).ImThumbnailPrev
 
                             Cell = gridBestellung.Rows(index).Cells(3)
                             Dim strProduktText As String = ""
                             Try
-                                If pwImagesOrder(index).Produkt.Produktgruppe.Length > 0 Then
-                                    strProduktText = pwImagesOrder(index).Produkt.Produktgruppe
+                                If pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Produktgruppe.Length > 0 Then
+                                    strProduktText = pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Produktgruppe
                                 End If
-                                If pwImagesOrder(index).Produkt.Kategorie.Length > 0 Then
+                                If pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Kategorie.Length > 0 Then
                                     If strProduktText.Length > 0 Then
                                         strProduktText = strProduktText & vbNewLine
                                     End If
-                                    strProduktText = strProduktText & pwImagesOrder(index).Produkt.Kategorie
+                                    strProduktText = strProduktText & pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Kategorie
                                 End If
-                                If pwImagesOrder(index).Produkt.Formatname.Length > 0 Then
+                                If pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Formatname.Length > 0 Then
                                     If strProduktText.Length > 0 Then
                                         strProduktText = strProduktText & vbNewLine
                                     End If
-                                    strProduktText = strProduktText & pwImagesOrder(index).Produkt.Formatname
+                                    strProduktText = strProduktText & pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Formatname
                                 End If
 
 
@@ -1237,7 +1239,7 @@ Public Class frmBestelluebersicht
 
 
                             Cell = gridBestellung.Rows(index).Cells(1)
-                            Cell.Value = pwImagesOrder(index).ImThumbnailPrev
+                            Cell.Value = pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).ImThumbnailPrev
                             iRowsSelected = iRowsSelected + 1
                         Catch ex As Exception
 

@@ -349,7 +349,7 @@ Partial Class frmEditImageProdukt
         Me.txtAuflösung.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txtAuflösung.Location = New System.Drawing.Point(83, 54)
         Me.txtAuflösung.Name = "txtAuflösung"
-        Me.txtAuflösung.Size = New System.Drawing.Size(166, 16)
+        Me.txtAuflösung.Size = New System.Drawing.Size(166, 20)
         Me.txtAuflösung.TabIndex = 19
         Me.txtAuflösung.Text = "Auflösung:"
         '

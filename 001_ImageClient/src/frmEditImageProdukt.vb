@@ -41,6 +41,7 @@ Public Class frmEditImageProdukt
 
         Try
             Me.Icon = modGeneralFunctions.ProgrammIcon
+            SplitContainerMain.PerformLayout()
             codecs = New RasterCodecs
 
             Me.BackColor = gBackcolor

@@ -73,8 +73,8 @@ Public Class frmOrders
                     LastChange = "-"
                     OrderXMLfile = ""
                     Try
-                        If System.IO.File.Exists(dir.FullName + "\pw_orderinfo.xml") Then
-                            OrderXMLfile = dir.FullName + "\pw_orderinfo.xml"
+                        If System.IO.File.Exists(dir.FullName + "\pw_OrderInfo.xml") Then
+                            OrderXMLfile = dir.FullName + "\pw_OrderInfo.xml"
                             OrdersFound = OrdersFound + 1
                         End If
                     Catch
@@ -162,7 +162,7 @@ Public Class frmOrders
         End Try
     End Sub
 
-    Private Sub gridOrders_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridOrders.CellContentDoubleClick
+    Private Sub gridOrders_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridOrders.CellDoubleClick
         Try
             LoadOrder()
         Catch ex As Exception

@@ -715,7 +715,7 @@ Public Class frmSelectImages
         Try
             Dim lpwImagesIndex As Integer = Thumb.Tag
             ' übertrag thumbs
-            Thumb.Image = pwImages(lpwImagesIndex).imThumbnailOrg
+            Thumb.Image = New Bitmap(pwImages(lpwImagesIndex).imThumbnailOrg)
             ' Only pictures with a product get their check box and labels set; other panels keep
             ' the state set when they were created.
             If pwImages(lpwImagesIndex).HasProduct = True Then

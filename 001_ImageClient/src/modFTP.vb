@@ -217,7 +217,7 @@ Module modFTP
 
             ' The output name uses the order slot index, padded to four digits, not the pwImages
             ' index.
-            fDest = AppPath & "order\" & IndexImagesOrder.ToString("0000") & "s.jpg"
+            fDest = AppPath & "Order\" & IndexImagesOrder.ToString("0000") & "s.jpg"
 
             If LeadSaveStamp(MyLeadTools, fDest, CountAppend) Then
 

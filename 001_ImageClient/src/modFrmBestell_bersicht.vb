@@ -115,7 +115,7 @@ Module modFrmBestellübersicht
            fBestellübersicht.ProgressBar1.Maximum = MaxpwImagesIndex - 1
            For i As Integer = 0 To MaxpwImagesIndex - 1
                Dim t As Integer
-               Dim Found As Boolean
+               Dim Found As Boolean = False
                Dim y As Boolean
                Try
                    If pwImages(i).HasProduct And pwImages(i).Produkt.ProduktID.Length > 0 Then
@@ -163,15 +163,15 @@ Module modFrmBestellübersicht
                                ' gives "00007.jpg".
                                fName = maxImagesOrder.ToString("00000") + ".jpg"
                                If IsImageJPG(pwImages(i).SrcImagePath) Then
-                                   File.Copy(pwImages(i).SrcImagePath, ApplicationLocalDataPath + "order\" + fName, True)
+                                   File.Copy(pwImages(i).SrcImagePath, ApplicationLocalDataPath + "Order\" + fName, True)
                                    ' Resets the attributes so a read-only source does not leave a
                                    ' read-only copy that a later overwrite would fail on.
-                                   File.SetAttributes(ApplicationLocalDataPath + "order\" + fName, FileAttributes.Normal)
+                                   File.SetAttributes(ApplicationLocalDataPath + "Order\" + fName, FileAttributes.Normal)
 
                                Else
                                    Dim codecs As New RasterCodecs
                                    Dim image As RasterImage = codecs.Load(pwImages(i).SrcImagePath)
-                                   If LeadSaveStamp(image, ApplicationLocalDataPath + "order\" + fName, 5) Then
+                                   If LeadSaveStamp(image, ApplicationLocalDataPath + "Order\" + fName, 5) Then
 
                                    End If
                                    Try
@@ -180,7 +180,7 @@ Module modFrmBestellübersicht
 
                                    End Try
                                End If
-                               pwImagesOrder(maxImagesOrder).InternalFullPath = ApplicationLocalDataPath + "order\" + fName
+                               pwImagesOrder(maxImagesOrder).InternalFullPath = ApplicationLocalDataPath + "Order\" + fName
                                pwImagesOrder(maxImagesOrder).InternalFilename = fName
                                ' The count is raised only after the file step succeeds. If the
                                ' copy or save throws, the filled slot is not counted and the next
@@ -263,7 +263,7 @@ Module modFrmBestellübersicht
            Next
            If fBestellübersicht.gridBestellung.Rows.Count = 0 Then
                ' With no visible lines the overview is hidden and no total is calculated.
-               fBestellübersicht.Visible = False
+               fBestellübersicht.BeginInvoke(New MethodInvoker(AddressOf fBestellübersicht.Hide))
            Else
                CalcGesamtPreis(fBestellübersicht)
            End If

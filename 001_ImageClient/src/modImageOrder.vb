@@ -119,6 +119,7 @@ Module modImageOrder
                 pwImagesOrder(i).NoOfPrintsPerImage = 0
                 pwImagesOrder(i).pwImagesIndex = 0
                 pwImagesOrder(i).Rotate = 0
+                pwImagesOrder(i).FarbWert = FarbWerte.Farbe
                 pwImagesOrder(i).InternalFullPath = ""
                 pwImagesOrder(i).InternalFilename = ""
 

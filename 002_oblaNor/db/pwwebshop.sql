@@ -137,11 +137,11 @@ VALUES (10, 'Renrotra', 1, 1.50, 1, 0.99, 0.49, 20, 1, 4.95, 7.95, 650, 0, 2, 'm
 
 INSERT INTO produkte (ProduktID, ShopID, FilialeID, Service, Produktgruppe, Kategorie, ProduktName, PaperWidth, PaperLength,
   `Oberfläche`, BasisPreis, Menge1, StaffelPreis1, Menge2, Staffelpreis2, Menge3, Staffelpreis3, Quality, Crop, Versandkostengruppe)
-VALUES (101, 10, 'Renrotra', 1, 'Fotos', 'Standard', '9x13', 89, 127, 1, 0.19, 50, 0.15, 100, 0.12, 200, 0.10, 80, 1, 'Brief'),
-       (102, 10, 'Renrotra', 1, 'Fotos', 'Standard', '10x15', 102, 152, 1, 0.25, 50, 0.20, 100, 0.17, 200, 0.14, 80, 1, 'Brief'),
-       (103, 10, 'Renrotra', 1, 'Fotos', 'Standard', '13x18', 127, 178, 1, 0.49, 25, 0.39, 50, 0.35, 0, 0, 80, 1, 'Brief'),
-       (104, 10, 'Renrotra', 1, 'Fotos', 'Panorama', '10x30', 102, 305, 1, 1.99, 10, 1.79, 0, 0, 0, 0, 80, 1, 'Paket'),
-       (105, 10, 'Renrotra', 1, 'Poster', 'Poster', '20x30', 203, 305, 1, 4.99, 5, 4.49, 10, 3.99, 0, 0, 90, 1, 'Paket'),
-       (106, 10, 'Renrotra', 1, 'Poster', 'Poster', '30x45', 305, 457, 1, 9.99, 5, 8.99, 0, 0, 0, 0, 90, 1, 'Paket');
+VALUES (101, 10, 'Renrotra', 1, 'Fotos', 'Standard', '9x13', 89, 127, 1, 0.19, 50, 0.15, 100, 0.12, 200, 0.10, 1500, 1, 'Brief'),
+       (102, 10, 'Renrotra', 1, 'Fotos', 'Standard', '10x15', 102, 152, 1, 0.25, 50, 0.20, 100, 0.17, 200, 0.14, 1800, 1, 'Brief'),
+       (103, 10, 'Renrotra', 1, 'Fotos', 'Standard', '13x18', 127, 178, 1, 0.49, 25, 0.39, 50, 0.35, 0, 0, 2100, 1, 'Brief'),
+       (104, 10, 'Renrotra', 1, 'Fotos', 'Panorama', '10x30', 102, 305, 1, 1.99, 10, 1.79, 0, 0, 0, 0, 3600, 1, 'Paket'),
+       (105, 10, 'Renrotra', 1, 'Poster', 'Poster', '20x30', 203, 305, 1, 4.99, 5, 4.49, 10, 3.99, 0, 0, 3600, 1, 'Paket'),
+       (106, 10, 'Renrotra', 1, 'Poster', 'Poster', '30x45', 305, 457, 1, 9.99, 5, 8.99, 0, 0, 0, 0, 5400, 1, 'Paket');
 
 INSERT INTO versandkostengruppe VALUES (10, 'Brief', 2.50), (10, 'Paket', 6.90);
