@@ -75,9 +75,9 @@ Public Module TestSupport
         Return Nothing
     End Function
 
-    ''' <summary>Presses a key in the focused window of the display, as a user answers a message box.</summary>
+    ''' <summary>Points at the middle of the display, where message boxes show, and presses a key there, as a user answers one.</summary>
     Public Sub PressKey(ByVal key As String)
-        Using p = Process.Start(New ProcessStartInfo("xdotool", "key " & key) With {.UseShellExecute = False})
+        Using p = Process.Start(New ProcessStartInfo("xdotool", "mousemove --polar 0 0 key " & key) With {.UseShellExecute = False})
             p.WaitForExit()
         End Using
     End Sub
