@@ -356,12 +356,4 @@ Public Class CheckoutTests
                                             Return False
                                         End Function)
     End Function
-
-    Private Function Xdotool(ByVal arguments As String) As String
-        Using p = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-            Dim output = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return output.Trim()
-        End Using
-    End Function
 End Class

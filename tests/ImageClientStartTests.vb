@@ -328,37 +328,20 @@ Public Class ImageClientStartTests
         Return seen.Count - stuck
     End Function
 
-    ''' <summary>Waits for condition, keeping this thread's windows alive.</summary>
-    Private Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        Dim deadline = Now.AddSeconds(seconds)
-        Do
-            If condition() Then Return True
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop While Now < deadline
-        Return False
-    End Function
-
     Private Function WaitForWindow(ByVal name As String, ByVal seconds As Integer) As Boolean
         Return WaitFor(Function() ShownWindows(name).Length > 0, seconds)
     End Function
 
     ''' <summary>The visible windows of the display whose name matches (Mono names each control's window after its text).</summary>
     Private Function ShownWindows(ByVal name As String) As String()
-        Using xdotool = Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name """ & name & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim ids = xdotool.StandardOutput.ReadToEnd()
-            xdotool.WaitForExit()
-            Return ids.Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
-        End Using
+        Return Xdotool("search --onlyvisible --name """ & name & """").Split({ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     ''' <summary>Clicks the first visible window whose name matches, as a user clicks a button.</summary>
     Private Function Click(ByVal name As String) As Boolean
         Dim found = ShownWindows(name)
         If found.Length = 0 Then Return False
-        Using xdotool = Process.Start(New ProcessStartInfo("xdotool", "mousemove --window " & found(0) & " 10 10 click 1") With {.UseShellExecute = False})
-            xdotool.WaitForExit()
-        End Using
+        Xdotool("mousemove --window " & found(0) & " 10 10 click 1")
         Return True
     End Function
 

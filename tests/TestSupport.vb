@@ -77,8 +77,26 @@ Public Module TestSupport
 
     ''' <summary>Points at the middle of the display, where message boxes show, and presses a key there, as a user answers one.</summary>
     Public Sub PressKey(ByVal key As String)
-        Using p = Process.Start(New ProcessStartInfo("xdotool", "mousemove --polar 0 0 key " & key) With {.UseShellExecute = False})
-            p.WaitForExit()
-        End Using
+        Xdotool("mousemove --polar 0 0 key " & key)
     End Sub
+
+    ''' <summary>Runs xdotool on the display with these arguments and returns what it printed.</summary>
+    Public Function Xdotool(ByVal arguments As String) As String
+        Using p = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim output = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output.Trim()
+        End Using
+    End Function
+
+    ''' <summary>Waits for condition, keeping this thread's windows alive.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim deadline = Now.AddSeconds(seconds)
+        Do
+            If condition() Then Return True
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop While Now < deadline
+        Return False
+    End Function
 End Module

@@ -149,19 +149,9 @@ Public Class UploadTests
         Return Path.Combine(OutDir, "ftp", "orders", id.ToString)
     End Function
 
-    Private Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer) As Boolean
-        For i = 1 To seconds * 2
-            If condition() Then Return True
-            Threading.Thread.Sleep(500)
-        Next
-        Return condition()
-    End Function
-
     ''' <summary>oblaNor's message boxes carry the program's name as their title.</summary>
     Private Function MessageShown() As Boolean
-        Using search = Process.Start(New ProcessStartInfo("xdotool", "search --name ""^oblaNor$""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Return search.StandardOutput.ReadToEnd().Trim() <> ""
-        End Using
+        Return Xdotool("search --name ""^oblaNor$""") <> ""
     End Function
 
     Private Function MailCount() As Integer
