@@ -103,7 +103,9 @@ Public Class FrmInfo
                                         strOldKategorie = strKategorie
                                     End If
                                     Call FillProduct(strInterneProduktID, I)
-                                    I = I + 1
+                                    ' FillProduct adds no row for an ID without a product
+                                    ' definition, so the next row index is the list's count.
+                                    I = Me.lstProduct.Items.Count
                                 End If
                             Catch
                             End Try
@@ -221,6 +223,7 @@ Public Class FrmInfo
             Loop Until EOF(I)
             FileClose(I)
         Catch ex As Exception
+            FileClose(I)
         End Try
 
     End Sub

@@ -44,16 +44,22 @@ Public Class KioskSettings
             fs = New IO.StreamReader(OptionsPath)
             xtr = New Xml.XmlTextReader(fs)
             xtr.XmlResolver = Nothing
-            If XMLSerializer.CanDeserialize(xtr) Then
-                ' Replaces the shared object as a whole. References taken earlier to the old
-                ' object or its GeneralSettings keep the old values.
-                classKioskSettings = XMLSerializer.Deserialize(xtr)
-                OptionsPath = filename
-            Else
-                classKioskSettings.SaveOptions(filename)
-            End If
-            xtr.Close()
-            fs.Close()
+            Try
+                If XMLSerializer.CanDeserialize(xtr) Then
+                    ' Replaces the shared object as a whole. References taken earlier to the old
+                    ' object or its GeneralSettings keep the old values.
+                    classKioskSettings = XMLSerializer.Deserialize(xtr)
+                    OptionsPath = filename
+                Else
+                    ' The file is closed before SaveOptions writes it anew.
+                    xtr.Close()
+                    fs.Close()
+                    classKioskSettings.SaveOptions(filename)
+                End If
+            Finally
+                xtr.Close()
+                fs.Close()
+            End Try
         Else
             classKioskSettings.SaveOptions(filename)
         End If

@@ -41,15 +41,21 @@ Public Class SerialCustomerPWSettings
             xmlReader.XmlResolver = Nothing
             ' Only a matching root element is loaded. The result replaces
             ' classCustomerInternalSettings and leaves this instance unchanged.
-            If xs.CanDeserialize(xmlReader) Then
-                ' Deserialize options.
-                classCustomerInternalSettings = DirectCast(xs.Deserialize(xmlReader), SerialCustomerPWSettings)
-                OptionsPath = filename
-            Else
-                classCustomerInternalSettings.SaveOptions(filename)
-            End If
-            xmlReader.Close()
-            sr.Close()
+            Try
+                If xs.CanDeserialize(xmlReader) Then
+                    ' Deserialize options.
+                    classCustomerInternalSettings = DirectCast(xs.Deserialize(xmlReader), SerialCustomerPWSettings)
+                    OptionsPath = filename
+                Else
+                    ' The file is closed before SaveOptions writes it anew.
+                    xmlReader.Close()
+                    sr.Close()
+                    classCustomerInternalSettings.SaveOptions(filename)
+                End If
+            Finally
+                xmlReader.Close()
+                sr.Close()
+            End Try
         Else
             ' A missing file is created from the current in-memory settings.
             classCustomerInternalSettings.SaveOptions(filename)

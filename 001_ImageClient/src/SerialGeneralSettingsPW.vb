@@ -205,19 +205,24 @@ Public Class SerialGeneralPWSettings
             xtr.XmlResolver = Nothing
             ' CanDeserialize checks only the root element, so a file with the right root but
             ' other content still reaches Deserialize.
-            If XMLSerializer.CanDeserialize(xtr) Then
-                ' Deserialize returns Object, so this assignment compiles only with Option
-                ' Strict Off. The new object's OptionsPath holds its initializer, not
-                ' filename.
-                classGeneralInternalSettings = XMLSerializer.Deserialize(xtr)
-                OptionsPath = filename
-            Else
-                ' A file whose root does not match is overwritten with the current shared
-                ' settings, and its content is lost.
-                classGeneralInternalSettings.SaveOptions(filename)
-            End If
-            xtr.Close()
-            fs.Close()
+            Try
+                If XMLSerializer.CanDeserialize(xtr) Then
+                    ' Deserialize returns Object, so this assignment compiles only with Option
+                    ' Strict Off. The new object's OptionsPath holds its initializer, not
+                    ' filename.
+                    classGeneralInternalSettings = XMLSerializer.Deserialize(xtr)
+                    OptionsPath = filename
+                Else
+                    ' A file whose root does not match is closed, then overwritten with the
+                    ' current shared settings, and its content is lost.
+                    xtr.Close()
+                    fs.Close()
+                    classGeneralInternalSettings.SaveOptions(filename)
+                End If
+            Finally
+                xtr.Close()
+                fs.Close()
+            End Try
         Else
             ' No file yet: the current shared settings are written to filename. While the
             ' shared object is still fresh, these are the defaults.

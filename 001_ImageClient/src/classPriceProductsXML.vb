@@ -319,10 +319,11 @@ Public Class classPriceProductsXML
     End Sub
 
     ''' <summary>
-    ''' Rewrites the whole file from memory. Any error ends silently in the Catch.
+    ''' Rewrites the whole file from memory. Text values are written XML-escaped. An error closes
+    ''' the file and is passed on to the caller.
     ''' </summary>
     Sub WriteXML(ByVal FileName As String)
-        Dim SW As StreamWriter
+        Dim SW As StreamWriter = Nothing
         Dim txt As String
         Dim a, b As Integer
         Dim tmp As String
@@ -353,10 +354,10 @@ Public Class classPriceProductsXML
                     ' reading back.
                     txt = txt & """ Fill=""" & ProductDefinition(b, a).Fill
                     txt = txt & """ Border=""" & ProductDefinition(b, a).Border
-                    txt = txt & """ FujiSizeName1=""" & ProductDefinition(b, a).FujiSizeName1
-                    txt = txt & """ FujiSizeName2=""" & ProductDefinition(b, a).FujiSizeName2
-                    txt = txt & """ Name=""" & ProductDefinition(b, a).Name
-                    txt = txt & """ ArticleCode=""" & ProductDefinition(b, a).ArticleCode.ToString
+                    txt = txt & """ FujiSizeName1=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).FujiSizeName1)
+                    txt = txt & """ FujiSizeName2=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).FujiSizeName2)
+                    txt = txt & """ Name=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).Name)
+                    txt = txt & """ ArticleCode=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).ArticleCode)
                     txt = txt & """ Surface=""" & ProductDefinition(b, a).Surface.ToString
                     txt = txt & """ Surface2=""" & ProductDefinition(b, a).Surface2.ToString
                     ' Doubles are written with the current culture's decimal separator, and CDbl
@@ -369,11 +370,15 @@ Public Class classPriceProductsXML
                     txt = txt & """ Price2=""" & ProductDefinition(b, a).Price2.ToString
                     txt = txt & """ Quantity3=""" & ProductDefinition(b, a).Quantity3.ToString
                     txt = txt & """ Price3=""" & ProductDefinition(b, a).Price3.ToString
-                    txt = txt & """ Printer=""" & ProductDefinition(b, a).Printer
-                    txt = txt & """ Printer2=""" & ProductDefinition(b, a).Printer2
-                    txt = txt & """ ftpID1=""" & ProductDefinition(b, a).FTPID
-                    txt = txt & """ ftpID2=""" & ProductDefinition(b, a).FTPID2
+                    txt = txt & """ Printer=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).Printer)
+                    txt = txt & """ Printer2=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).Printer2)
+                    txt = txt & """ ftpID1=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).FTPID)
+                    txt = txt & """ ftpID2=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).FTPID2)
                     txt = txt & """ Quality=""" & ProductDefinition(b, a).Quality
+                    txt = txt & """ InterneProduktID=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).InterneProduktID)
+                    txt = txt & """ Crop=""" & ProductDefinition(b, a).Crop
+                    txt = txt & """ PaperSource=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).PaperSource)
+                    txt = txt & """ Versandkostengruppe=""" & Security.SecurityElement.Escape(ProductDefinition(b, a).versandkostengruppe)
                     txt = txt & """/>"
                     SW.WriteLine(txt)
                 Next
@@ -385,15 +390,16 @@ Public Class classPriceProductsXML
                 SW.WriteLine(txt)
 
                 txt = "    <Indexprint Active=""" & IndexCD(a).IndexPrint.ToString
-                txt = txt & """ Name=""" & IndexCD(a).IndexProductName
-                txt = txt & """ ArticleCode=""" & IndexCD(a).ArticlecodeIndex
+                txt = txt & """ Name=""" & Security.SecurityElement.Escape(IndexCD(a).IndexProductName)
+                txt = txt & """ ArticleCode=""" & Security.SecurityElement.Escape(IndexCD(a).ArticlecodeIndex)
                 txt = txt & """ Price=""" & IndexCD(a).IndexBasePrice.ToString
                 txt = txt & """ FollowIndexPrice=""" & IndexCD(a).FollowIndexPrice.ToString
+                txt = txt & """ IndexNoThumbs=""" & IndexCD(a).IndexNoThumbs.ToString
                 txt = txt & """/>"
                 SW.WriteLine(txt)
 
                 txt = "    <CD Active=""" & IndexCD(a).CD.ToString
-                txt = txt & """ ArticleCode=""" & IndexCD(a).ArticlecodeCD
+                txt = txt & """ ArticleCode=""" & Security.SecurityElement.Escape(IndexCD(a).ArticlecodeCD)
                 txt = txt & """ Price=""" & IndexCD(a).CDBasePrice.ToString
                 txt = txt & """ Price2=""" & IndexCD(a).CDBasePrice2.ToString
                 txt = txt & """ MB=""" & IndexCD(a).MB.ToString
@@ -404,8 +410,8 @@ Public Class classPriceProductsXML
                 txt = txt & """ Border=""" & ProductOrderSettings(a).Border.ToString
                 txt = txt & """ SecondSurfaceSelected=""" & ProductOrderSettings(a).SecondSurfaceSelected.ToString
                 txt = txt & """ SecondSurface=""" & ProductOrderSettings(a).SecondSurface.ToString
-                txt = txt & """ SecondSurfaceName=""" & ProductOrderSettings(a).SecondSurfaceName
-                txt = txt & """ StandardProduct=""" & ProductOrderSettings(a).StandardProduct
+                txt = txt & """ SecondSurfaceName=""" & Security.SecurityElement.Escape(ProductOrderSettings(a).SecondSurfaceName)
+                txt = txt & """ StandardProduct=""" & Security.SecurityElement.Escape(ProductOrderSettings(a).StandardProduct)
                 txt = txt & """/>"
                 SW.WriteLine(txt)
 
@@ -415,6 +421,9 @@ Public Class classPriceProductsXML
             SW.WriteLine("</PriceProducts>")
             SW.Close()
         Catch ex As Exception
+            Throw
+        Finally
+            If SW IsNot Nothing Then SW.Close()
         End Try
     End Sub
 

@@ -18,8 +18,8 @@ Public Class classpwOrders
     ''' </summary>
     Const MAXORDERIMAGES = 5000
     ''' <summary>
-    ''' strucPWInvoiceProduct(MAXBONPRODUCT) has 51 slots, indices 0 to 50. InitOrderXML clears
-    ''' indices 0 to 49.
+    ''' strucPWInvoiceProduct(MAXBONPRODUCT) starts with 51 slots, indices 0 to 50. GetBonProduct
+    ''' grows it for longer invoices, and InitOrderXML clears every slot.
     ''' </summary>
     Const MAXBONPRODUCT = 50
     Const CD_IMAGES_DIR As String = "\Pictures\"
@@ -284,6 +284,9 @@ Public Class classpwOrders
 
         Try
             Call InitOrderXML()
+            ' An image element fills only the attributes it has, so no slot keeps an earlier
+            ' order's values.
+            Array.Clear(Me.OrderImages, 0, Me.OrderImages.Length)
             ' Load the reader with the data file and ignore all
             ' white space nodes.
             '====================================================
@@ -335,7 +338,7 @@ Public Class classpwOrders
 
     ''' <summary>
     ''' Copies invoice slot ID into the structure returned by pwInvoiceProduct. Valid IDs for the
-    ''' current order run from 0 to MaxInvoiceProducts - 1. An ID outside 0 to 50 throws
+    ''' current order run from 0 to MaxInvoiceProducts - 1. An ID outside the array throws
     ''' IndexOutOfRangeException.
     ''' </summary>
     Public Sub GetInvoiceProducts(ByVal ID As Integer)
@@ -362,16 +365,15 @@ Public Class classpwOrders
 #Region "XML Order"
 
     ''' <summary>
-    ''' Resets the working data before a read. Not every field is reset here. Border, SecondSurface
-    ''' and KundenInfo in the order info, the customer's Vorname and the whole shop address keep
-    ''' their values from an earlier read unless the new file sets them.
+    ''' Resets the working data before a read, so nothing of an earlier read is reported for a new
+    ''' file that lacks it.
     ''' </summary>
     Private Sub InitOrderXML()
         'Init der XML Order
 
         Dim itmp As Integer
         Me.m_MaxInvoiceProducts = 0
-        For itmp = 0 To MAXBONPRODUCT - 1
+        For itmp = 0 To UBound(strucPWInvoiceProduct)
             strucPWInvoiceProduct(itmp).Name = ""
             strucPWInvoiceProduct(itmp).NoOfPrints = 0
             strucPWInvoiceProduct(itmp).ProductTotal = ""
@@ -396,6 +398,9 @@ Public Class classpwOrders
         strucPWOrderInfo.Typ = ""
         strucPWOrderInfo.Vat = ""
         strucPWOrderInfo.Vat_Value = ""
+        strucPWOrderInfo.Border = ""
+        strucPWOrderInfo.SecondSurface = ""
+        strucPWOrderInfo.KundenInfo = ""
 
         strucPWOrderInfo.ColorEnhancemant = False
         strucPWOrderInfo.AutoprintInvoice = False
@@ -421,6 +426,7 @@ Public Class classpwOrders
         m_InvoiceProductSubTotal.Versandkosten = ""
 
         m_CustomerAdress.Anrede = ""
+        m_CustomerAdress.Vorname = ""
         m_CustomerAdress.Email = ""
         m_CustomerAdress.Name = ""
         m_CustomerAdress.Ort = ""
@@ -441,6 +447,12 @@ Public Class classpwOrders
         m_ShippingAddress.Info = ""
         m_ShippingAddress.Land = ""
 
+        m_ShopAddress.Name = ""
+        m_ShopAddress.Strasse = ""
+        m_ShopAddress.PLZ = ""
+        m_ShopAddress.Ort = ""
+        m_ShopAddress.Telefon = ""
+        m_ShopAddress.Email = ""
 
         strucPWCDInfo.used = False
         strucPWCDInfo.BurnOtherFiles = False
@@ -667,8 +679,9 @@ Public Class classpwOrders
     End Sub
 
     ''' <summary>
-    ''' Each bonproduct element fills the slot at m_MaxInvoiceProducts. The count then advances
-    ''' once, even if no attribute was recognised or every conversion failed.
+    ''' Each bonproduct element fills the slot at m_MaxInvoiceProducts, growing the array when it
+    ''' is full. The count then advances once, even if no attribute was recognised or every
+    ''' conversion failed.
     ''' </summary>
     Private Sub GetBonProduct(ByVal node As XmlNode)
         'Produkte unter dem Kunden Bestellungen
@@ -678,6 +691,7 @@ Public Class classpwOrders
         Dim tmpname As String
 
         If XmlNodeType.Element = node.NodeType Then
+            If Me.m_MaxInvoiceProducts > UBound(strucPWInvoiceProduct) Then ReDim Preserve strucPWInvoiceProduct(Me.m_MaxInvoiceProducts)
             rootAttributes = node.Attributes
             For Each attrib In rootAttributes
                 Try

@@ -501,7 +501,11 @@ Public Class frmBestelluebersicht
                     End If
                     gOrderNumber = GetAuftragsnummer(OrderNumberType, OrderFilialeID, 0)
                     panelProgress.Visible = True
-                    OrderInfo(True, Me.ProgressBar1, True)
+                    ' Without its order file the order is not sent; it stays in the overview.
+                    If Not OrderInfo(True, Me.ProgressBar1, True) Then
+                        panelProgress.Visible = False
+                        Return
+                    End If
                     txtTotalPrice.Text = GetCurrency(0.0)
 
                     frmMainAuswahl.Hide()
@@ -642,9 +646,13 @@ Public Class frmBestelluebersicht
                                             If LeadSaveStamp(image1, ApplicationLocalDataPath & "Order\" & FileName, 5) Then
 
 
+                                            Else
+                                                Throw New IO.IOException("LeadSaveStamp " & FileName)
                                             End If
                                             Try
                                                 image1.DisableEvents()
+                                                image1.Dispose()
+                                                codecs1.Dispose()
                                             Catch
 
                                             End Try
@@ -659,7 +667,10 @@ Public Class frmBestelluebersicht
                                         maxImagesOrder = maxImagesOrder + 1
 
                                     Catch ex As Exception
-
+                                        ' The image keeps its choice, so it is not lost and the
+                                        ' next showing tries again.
+                                        MainExeptionLog(Me.Name & " frmBestelluebersicht_VisibleChanged Datei", ex.ToString)
+                                        Continue For
                                     End Try
 
 

@@ -147,7 +147,7 @@ Public Class frmEditImageProdukt
             End With
             ' A zero from GetWithHeight means no format size is known, and the frame then takes
             ' the image's own proportions.
-            GetWithHeight(pwImagesOrder(gEditpwImagexOrdersIndex).Produkt, lThumbWidth, lThumbHeight)
+            GetWithHeight(If(aktpwImagesOrder, pwImagesOrder(gEditpwImagexOrdersIndex).Produkt, pwImages(gEditpwImagexOrdersIndex).Produkt), lThumbWidth, lThumbHeight)
 
             If lThumbWidth = 0 Or lThumbHeight = 0 Then
                 lThumbWidth = ltBigThumb.Image.Width
@@ -416,6 +416,7 @@ Public Class frmEditImageProdukt
             ' The frame area was filled with opaque White, so clearing that colour lets the image
             ' show through inside the frame.
             gImage.MakeTransparent(Color.White)
+            If mPicDim.Image IsNot Nothing Then mPicDim.Image.Dispose()
             mPicDim.Image = mPicDim.BackgroundImage
             mPicDim.Image = CType(gImage, Bitmap)
             ' The quality hint is refreshed on every redraw, so it follows every drag, nudge and
@@ -454,26 +455,27 @@ Public Class frmEditImageProdukt
                     ltBigThumb.Width = SplitContainerAuswahl.Panel1.Width
                     ltBigThumb.Left = 0
 
+                    ' The viewer takes the format's proportions, ThumbWidth x ThumbHeight.
                     If ThumbHeight > 0 And ThumbWidth > 0 Then
-                        If lAusHoehe > lBildBreite Then
-                            lRasio = lBildBreite / lAusHoehe
+                        If ThumbWidth > ThumbHeight Then
+                            lRasio = ThumbHeight / ThumbWidth
                             ltBigThumb.Height = CInt(ltBigThumb.Width * lRasio)
                             ltBigThumb.Top = CInt((SplitContainerAuswahl.Panel1.Height - ltBigThumb.Height) / 2)
                             If ltBigThumb.Top < 0 Then
                                 ltBigThumb.Height = SplitContainerAuswahl.Panel1.Height
                                 ltBigThumb.Top = 0
-                                lRasio = lAusHoehe / lBildBreite
+                                lRasio = ThumbWidth / ThumbHeight
                                 ltBigThumb.Width = CInt(ltBigThumb.Height * lRasio)
                                 ltBigThumb.Left = CInt((SplitContainerAuswahl.Panel1.Width - ltBigThumb.Width) / 2)
                             End If
                         Else
-                            lRasio = lAusHoehe / lBildBreite
+                            lRasio = ThumbWidth / ThumbHeight
                             ltBigThumb.Width = CInt(ltBigThumb.Height * lRasio)
                             ltBigThumb.Left = CInt((SplitContainerAuswahl.Panel1.Width - ltBigThumb.Width) / 2)
                             If ltBigThumb.Left < 0 Then
                                 ltBigThumb.Width = SplitContainerAuswahl.Panel1.Width
                                 ltBigThumb.Left = 0
-                                lRasio = lBildBreite / lAusHoehe
+                                lRasio = ThumbHeight / ThumbWidth
                                 ltBigThumb.Height = CInt(ltBigThumb.Width * lRasio)
                                 ltBigThumb.Top = CInt((SplitContainerAuswahl.Panel1.Height - ltBigThumb.Height) / 2)
                             End If
@@ -654,9 +656,9 @@ Public Class frmEditImageProdukt
     End Sub
 
     ''' <summary>
-    ''' This converts the frame to image pixels and rates its shorter side against the product's
-    ''' Quality value. For Quality 1200: a short side of 1500 gives QualityText(0), 800 gives
-    ''' QualityText(1), and 500 gives QualityText(2) on red.
+    ''' This converts the frame to image pixels and rates its shorter side against the Quality
+    ''' value of the product chosen in the dialog. For Quality 1200: a short side of 1500 gives
+    ''' QualityText(0), 800 gives QualityText(1), and 500 gives QualityText(2) on red.
     ''' </summary>
     Private Sub CheckQuality()
         Try
@@ -681,7 +683,7 @@ Public Class frmEditImageProdukt
                 ' Only the first matching product is used. With no match, a Quality of 0, or a
                 ' zero size, the text stays empty on white, but the pixel size is still shown.
                 For i As Integer = 0 To MaxProductDefinition(0) - 1
-                    If ProductDefinition(i, 0).InterneProduktID = pwImagesOrder(gEditpwImagexOrdersIndex).Produkt.ProduktID Then
+                    If ProductDefinition(i, 0).InterneProduktID = GetProduktID(cboProduktgruppe.Text, cboKategorie.Text, cboFormat.Text) Then
                         If ProductDefinition(i, 0).Quality > 0 Then
                             If lImageSize > 0 Then
                                 If lImageSize > ProductDefinition(i, 0).Quality Then

@@ -184,10 +184,10 @@ Public Class frmOrderConfirm
             If chkIndex.Checked = True Then
                 If IndexCD(0).IndexNoThumbs > 0 Then
                     IndexCD(0).IndexPrintSelected = True
-                    ' The Integer assignment rounds the quotient, so 25 images at 12 thumbnails
-                    ' per sheet give 25 / 12 + 0.5 = 2.58, which becomes 3 index prints. The
-                    ' IndexNoThumbs > 0 check above keeps this from dividing by zero.
-                    IndexPrints = maxImagesOrder / IndexCD(0).IndexNoThumbs + 0.5
+                    ' The quotient is rounded up, so 25 images at 12 thumbnails per sheet give
+                    ' 3 index prints and 24 images give 2. The IndexNoThumbs > 0 check above
+                    ' keeps this from dividing by zero.
+                    IndexPrints = Math.Ceiling(maxImagesOrder / IndexCD(0).IndexNoThumbs)
                     GetIndexTotalPrice(IndexPrints)
                     GP = GP + IndexCD(0).TotalIndexPrice
                     gridBasket.Rows.Add("Indexprint", IndexPrints, IndexCD(0).TotalIndexPrice)
@@ -267,7 +267,7 @@ Public Class frmOrderConfirm
             Dim NoOfFollowPrints As Double
 
 
-            IndexCD(SelectedService).NoOfIndexprints = IndexPrints
+            IndexCD(0).NoOfIndexprints = IndexPrints
 
 
             ' The first index print costs IndexBasePrice, and each further one adds
@@ -276,8 +276,8 @@ Public Class frmOrderConfirm
             IndexCD(0).TotalIndexPrice = IndexCD(0).IndexBasePrice
 
             If IndexPrints > 1 Then
-                NoOfFollowPrints = CDbl(IndexCD(SelectedService).FollowIndexPrice * (IndexPrints - 1))
-                IndexCD(SelectedService).TotalIndexPrice = IndexCD(SelectedService).TotalIndexPrice + NoOfFollowPrints
+                NoOfFollowPrints = CDbl(IndexCD(0).FollowIndexPrice * (IndexPrints - 1))
+                IndexCD(0).TotalIndexPrice = IndexCD(0).TotalIndexPrice + NoOfFollowPrints
             End If
 
         Catch ex As Exception

@@ -145,7 +145,8 @@ Public Class frmOrders
                 End If
             End If
         Catch ex As Exception
-
+            ' A partly deleted folder is shown as the disk now holds it.
+            Call ScanOrders()
         End Try
     End Sub
 
@@ -157,6 +158,7 @@ Public Class frmOrders
                 DialogResult = Windows.Forms.DialogResult.No
                 Me.Close()
             End If
+            frmSaveO.Dispose()
         Catch ex As Exception
 
         End Try
@@ -172,9 +174,8 @@ Public Class frmOrders
 
     Private Sub LoadOrder()
         Try
-            ' InitPWImages runs before the selection check, and the form closes with OK even when
-            ' no row is selected or the XML cannot be read.
-            InitPWImages()
+            ' The current images are replaced, and the form closes with OK, only when a row is
+            ' selected and its XML can be read.
             If Me.gridOrders.SelectedRows.Count > 0 Then
                 Dim DeleteCell As DataGridViewCell
                 ' Column 3 is the hidden OrderFilenName column holding the full path of
@@ -185,6 +186,7 @@ Public Class frmOrders
                     Dim order As New classpwOrders
                     Dim Message As String = ""
                     If order.ReadPwOrderXml(MyFileInfo.FullName, "") Then
+                        InitPWImages()
                         For i As Integer = 0 To order.NoOfOrderImages - 1
                             Try
                                 ' Loaded images are appended from MaxpwImagesIndex. An image that
@@ -209,11 +211,11 @@ Public Class frmOrders
 
                             End Try
                         Next
+                        DialogResult = Windows.Forms.DialogResult.OK
+                        Me.Close()
                     End If
                 End If
             End If
-            DialogResult = Windows.Forms.DialogResult.OK
-            Me.Close()
         Catch ex As Exception
 
         End Try

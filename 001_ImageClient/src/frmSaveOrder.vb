@@ -18,7 +18,7 @@ Public Class frmSaveOrder
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        OrderInfo(False, New ProgressBar, False)
+        If Not OrderInfo(False, New ProgressBar, False) Then Return
         DoSaveOrder(txtOrderName.Text)
         DialogResult = Windows.Forms.DialogResult.OK
     End Sub

@@ -626,9 +626,9 @@ Public Class frmSelectImages
     Private Sub BackgroundWorkerCreateThumb1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerCreateThumb1.DoWork
         Dim lpwImagesIndex As Integer
         Try
-            ' The position comes from the shared ThumbIndex0, not from a worker argument.
+            ' The position is the ThumbIndex0 that the timer handed over as the worker argument.
             ' RunWorkerCompleted reads ThumbIndex1 again to find the panel to fill.
-            ThumbIndex1 = ThumbIndex0 - 1
+            ThumbIndex1 = CInt(e.Argument) - 1
             If ThumbIndex1 < 0 Then
                 MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb1_DoWork pwImagesIndex ungültig", ThumbIndex1.ToString)
                 Exit Sub
@@ -661,8 +661,9 @@ Public Class frmSelectImages
     Private Sub BackgroundWorkerCreateThumb1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerCreateThumb1.RunWorkerCompleted
         Try
             ' RunWorkerCompleted is raised on the UI thread, so the picture box is filled here.
-            ' When CancleCreateThumb is set, the result is not attached.
-            If Me.CancleCreateThumb = True Then Exit Sub
+            ' When CancleCreateThumb is set, or the run was cancelled for another folder, the
+            ' result is not attached.
+            If Me.CancleCreateThumb = True Or BackgroundWorkerCreateThumb1.CancellationPending Then Exit Sub
             AddThumbnail(CType(Me.FlowLayoutPanel1.Controls.Item(ThumbIndex1).Controls.Item(1), System.Windows.Forms.PictureBox), ThumbIndex1)
         Catch ex As Exception
             MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb1_RunWorkerCompleted BackgroundWorkerCreateThumb1_DoWork ex1", ex.ToString())
@@ -674,7 +675,7 @@ Public Class frmSelectImages
     Private Sub BackgroundWorkerCreateThumb2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerCreateThumb2.DoWork
         Dim lpwImagesIndex As Integer
         Try
-            ThumbIndex2 = ThumbIndex0 - 1
+            ThumbIndex2 = CInt(e.Argument) - 1
             If ThumbIndex2 < 0 Then
                 MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb2_DoWork pwImagesIndex ungültig", ThumbIndex2.ToString)
                 Exit Sub
@@ -683,8 +684,8 @@ Public Class frmSelectImages
                 MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb2_DoWork pwImagesIndex ungültig", ThumbIndex2.ToString)
                 Exit Sub
             End If
-            ' Same steps as in BackgroundWorkerCreateThumb1_DoWork; both read ThumbIndex0, so
-            ' which position a worker gets depends on which one the timer started.
+            ' Same steps as in BackgroundWorkerCreateThumb1_DoWork; each worker gets its own
+            ' position from the timer.
             lpwImagesIndex = Me.FlowLayoutPanel1.Controls.Item(ThumbIndex2).Controls.Item(1).Tag
             If pwImages(lpwImagesIndex).SrcImagePath.Length = 0 Then
                 MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb2_DoWork pwImages(pwImagesIndex).DestinationPath.Length=0", "")
@@ -702,7 +703,7 @@ Public Class frmSelectImages
     ' Fehlermeldung
     Private Sub BackgroundWorkerCreateThumb2_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerCreateThumb2.RunWorkerCompleted
         Try
-            If Me.CancleCreateThumb = True Then Exit Sub
+            If Me.CancleCreateThumb = True Or BackgroundWorkerCreateThumb2.CancellationPending Then Exit Sub
             AddThumbnail(CType(Me.FlowLayoutPanel1.Controls.Item(ThumbIndex2).Controls.Item(1), System.Windows.Forms.PictureBox), ThumbIndex2)
         Catch ex As Exception
             MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb2_RunWorkerCompleted BackgroundWorkerCreateThumb2_DoWork ex1", ex.ToString())
@@ -746,12 +747,12 @@ Public Class frmSelectImages
             If ThumbIndex0 <= pwDirectories(pwDirectoriesIndex).BisPwImagesOrder - pwDirectories(pwDirectoriesIndex).VonPwImagesOrder Then
                 If Not BackgroundWorkerCreateThumb1.IsBusy Then
                     ThumbIndex0 = ThumbIndex0 + 1
-                    BackgroundWorkerCreateThumb1.RunWorkerAsync()
+                    BackgroundWorkerCreateThumb1.RunWorkerAsync(ThumbIndex0)
                     timerCreateThumb.Start()
                     Exit Sub
                 ElseIf Not BackgroundWorkerCreateThumb2.IsBusy Then
                     ThumbIndex0 = ThumbIndex0 + 1
-                    BackgroundWorkerCreateThumb2.RunWorkerAsync()
+                    BackgroundWorkerCreateThumb2.RunWorkerAsync(ThumbIndex0)
                 End If
                 timerCreateThumb.Start()
             End If

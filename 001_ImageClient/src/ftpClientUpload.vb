@@ -266,6 +266,7 @@ Public Class ftpClientUpload
                                                                     RasterSizeFlags.Resample)
                     ' Run the command on image
                     resize.Run(MyImage)
+                    MyImage.Dispose()
                     ' Get the destination image
                     MyImage = resize.DestinationImage
 
@@ -275,6 +276,7 @@ Public Class ftpClientUpload
                     MyImage.Dispose()
 
                 End If
+                MyCodec.Dispose()
             Catch Ex As Exception
             End Try
         End If
@@ -394,6 +396,8 @@ Public Class ftpClientUpload
                     End If
                 Catch ex As Exception
                     LogDB("pwStartBilderOffline Foto Service Daldanor", "UpLoadKioskOrder Auftragsdatei:", LogType.Exception, ex.ToString)
+                    ' Without its order number the order would go to a wrong server folder.
+                    Exit Function
                 End Try
 
                 Application.DoEvents()

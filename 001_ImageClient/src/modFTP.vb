@@ -6,10 +6,10 @@ Module modFTP
 #Region "ftpOrder"
     ''' <summary>
     ''' Builds the whole order XML in the shared ftpXMLOrderInfo buffer and writes it once at the
-    ''' end. Any exception in here is swallowed, and FinalizeFTP is then not reached, so no file is
-    ''' written. Only one order can be built at a time, since the buffer is module state.
+    ''' end. Returns False when an exception stops it; FinalizeFTP is then not reached, so no file
+    ''' is written. Only one order can be built at a time, since the buffer is module state.
     ''' </summary>
-    Public Sub OrderInfo(ByVal StartUpload As Boolean, ByVal ProgressBar1 As ProgressBar, Cropping As Boolean)
+    Public Function OrderInfo(ByVal StartUpload As Boolean, ByVal ProgressBar1 As ProgressBar, Cropping As Boolean) As Boolean
         Dim ftpCount, MaxImageSize As Integer
         Dim fSource, ftpID, Produktionsbeschreibung, Formatname, Kategorie, Produktgruppe As String
 
@@ -114,13 +114,13 @@ Module modFTP
 
 
             FinalizeFTP()
-
+            OrderInfo = True
 
         Catch ex As Exception
 
         End Try
 
-    End Sub
+    End Function
 
     Private Function DoCrop(IndexImagesOrder As Integer, ByVal aktPWIndexFromGridIndex As Integer) As String
         Dim fSource As String = pwImagesOrder(IndexImagesOrder).InternalFilename
@@ -167,10 +167,9 @@ Module modFTP
             If pwImagesOrder(IndexImagesOrder).FarbWert <> FarbWerte.Farbe Then ImageColor = True
             If pwImagesOrder(IndexImagesOrder).CropRec.Width > 0 And pwImagesOrder(IndexImagesOrder).CropRec.Height > 0 Then ImageCrop = True
 
-            ' Only rotation, colour, crop or resize trigger a load and re-save. Otherwise the
-            ' original InternalFilename is returned unchanged. CropImage alone does not count
-            ' here, because its fallback below runs only after this exit point.
-            If Not ImageResize And Not ImageRotate And Not ImageColor And Not ImageCrop Then GoTo Exit_Function
+            ' Only rotation, colour, crop, the product's CropImage or resize trigger a load and
+            ' re-save. Otherwise the original InternalFilename is returned unchanged.
+            If Not ImageResize And Not ImageRotate And Not ImageColor And Not ImageCrop And Not pwImagesOrder(IndexImagesOrder).CropImage Then GoTo Exit_Function
 
             MyLeadTools = CodecX.Load(fFullPath)
             ' Rotation happens before cropping, so CropRec is applied to the rotated image.
@@ -206,10 +205,11 @@ Module modFTP
             End If
 
             CountAppend = 5
-            If ImageResize Then
-                ' The ratio comes from the short side of the file on disk, read before rotation
-                ' and crop, but it scales the current image. Example: a 4000x3000 source with
-                ' MaxImageSize 1500 gives 0.5, so a 2000x1500 crop becomes 1000x750.
+            ' The short side of the image as it now is, after rotation and crop.
+            If MyLeadTools.Height < MyLeadTools.Width Then shortSource = MyLeadTools.Height Else shortSource = MyLeadTools.Width
+            If ImageResize And shortSource > MaxImageSize Then
+                ' The ratio brings the current short side down to MaxImageSize. Example: a
+                ' 2000x1600 crop with MaxImageSize 1200 gives 0.75 and becomes 1500x1200.
                 AspectRatio = MaxImageSize / shortSource
                 LeadResize(MyLeadTools, MyLeadTools.Width * AspectRatio, MyLeadTools.Height * AspectRatio)
                 CountAppend = 14
@@ -220,13 +220,11 @@ Module modFTP
             fDest = AppPath & "Order\" & IndexImagesOrder.ToString("0000") & "s.jpg"
 
             If LeadSaveStamp(MyLeadTools, fDest, CountAppend) Then
-
+                ' Only the bare file name goes back, for example "0007s.jpg" for order slot 7, and
+                ' not the full path. When the save fails, or on any exception before this line,
+                ' the original InternalFilename is returned instead.
+                fSource = IndexImagesOrder.ToString("0000") & "s.jpg"
             End If
-
-            ' Only the bare file name goes back, for example "0007s.jpg" for order slot 7, and not
-            ' the full path. On any exception before this line, the original InternalFilename is
-            ' returned instead.
-            fSource = IndexImagesOrder.ToString("0000") & "s.jpg"
             MyLeadTools.Dispose()
 
         Catch ex As Exception
@@ -350,7 +348,7 @@ Exit_Function:
         xmlOrder = xmlOrder & """ OrdernumberDB=""" & gOrderNumber
         xmlOrder = xmlOrder & """ MachineID=""" & "98000000"
         ' The Computername attribute is filled from the customer's Info setting.
-        xmlOrder = xmlOrder & """ Computername = """ & classCustomerInternalSettings.CustomerSettings.Info
+        xmlOrder = xmlOrder & """ Computername = """ & ErsetzeVerboteneXMLZeichen(classCustomerInternalSettings.CustomerSettings.Info)
         ' Now.ToString follows the current culture's date format.
         xmlOrder = xmlOrder & """ Date=""" & Now.ToString
         xmlOrder = xmlOrder & """ VatPercent=""" & classFilialeSettings.GeneralSettings.Vat.ToString

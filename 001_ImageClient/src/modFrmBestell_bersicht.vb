@@ -173,9 +173,13 @@ Module modFrmBestellübersicht
                                    Dim image As RasterImage = codecs.Load(pwImages(i).SrcImagePath)
                                    If LeadSaveStamp(image, ApplicationLocalDataPath + "Order\" + fName, 5) Then
 
+                                   Else
+                                       Throw New IO.IOException("LeadSaveStamp " + fName)
                                    End If
                                    Try
                                        image.DisableEvents()
+                                       image.Dispose()
+                                       codecs.Dispose()
                                    Catch ex As Exception
 
                                    End Try
@@ -187,13 +191,16 @@ Module modFrmBestellübersicht
                                ' new line reuses it.
                                maxImagesOrder += 1
                            Catch ex As Exception
-
+                               ' The picture keeps its selection and product, so it is not lost
+                               ' and the next update tries again.
+                               MainExeptionLog(" DoUpdateGridBestellung Datei", ex.ToString)
+                               Continue For
                            End Try
                        End If
 
                    End If
-                   ' The picture's selection is cleared whether or not a line was added, so the
-                   ' next update does not add it again.
+                   ' The picture's selection is cleared once it has its line, so the next update
+                   ' does not add it again.
                    pwImages(i).HasProduct = False
                    pwImages(i).Selected = False
                    pwImages(i).Produkt.Formatname = ""
@@ -311,11 +318,11 @@ Module modFrmBestellübersicht
    Private Sub GetIndexTotalPrice(ByRef IndexPrints As Integer)
        Try
            Dim Indexpreis As Double
-           IndexCD(SelectedService).NoOfIndexprints = IndexPrints
+           IndexCD(0).NoOfIndexprints = IndexPrints
            IndexCD(0).TotalIndexPrice = IndexCD(0).IndexBasePrice
            If IndexPrints >= 2 Then
-               Indexpreis = IndexCD(SelectedService).FollowIndexPrice * (IndexPrints - 1)
-               IndexCD(SelectedService).TotalIndexPrice += Indexpreis
+               Indexpreis = IndexCD(0).FollowIndexPrice * (IndexPrints - 1)
+               IndexCD(0).TotalIndexPrice += Indexpreis
            End If
        Catch ex As Exception
            MainExeptionLog("GetIndexTotalPrice", ex.ToString)

@@ -255,10 +255,10 @@ Module modGeneralFunctions
 
             Try
                 ' The path is relative to the current directory. A missing logo is ignored by the
-                ' inner Catch.
-                Dim fs As New FileStream(".\Logo.jpg", FileMode.Open)
-                lblHeadLogo.BackgroundImage = New Bitmap(fs)
-                fs.Close()
+                ' inner Catch. The logo is copied, as a bitmap needs its stream while it is shown.
+                Using fs As New FileStream(".\Logo.jpg", FileMode.Open, FileAccess.Read), logo As New Bitmap(fs)
+                    lblHeadLogo.BackgroundImage = New Bitmap(logo)
+                End Using
             Catch
                 ' nur bei bestehender Datei ausführen
             End Try

@@ -133,6 +133,7 @@ Module modImageOrder
                 pwImages(i).Height = 0
                 pwImages(i).Adobe = False
                 pwImages(i).AufnahmeDatum = ""
+                pwImages(i).ExifRead = False
                 If pwImages(i).ThumbCreated Then
                     Try
                         pwImages(i).imThumbnailOrg.Dispose()
@@ -181,6 +182,7 @@ Module modImageOrder
     End Sub
 
     Public Sub GetExifData_GetManufacturerNET(ByVal filename As String, ByVal PWImagesIndex As Integer)
+        Dim Bitm As Bitmap = Nothing
         Try
             Dim ExifString As String
 
@@ -192,7 +194,7 @@ Module modImageOrder
                 End If
                 ExifString = ""
 
-                Dim Bitm As New Bitmap(filename)
+                Bitm = New Bitmap(filename)
 
                 If Not Bitm Is Nothing Then
                     Dim pi() As Imaging.PropertyItem = Bitm.PropertyItems
@@ -232,6 +234,9 @@ Module modImageOrder
             Return
         Catch ex As Exception
 
+        Finally
+            ' Releases the file and the image, also when the EXIF data could not be read.
+            If Bitm IsNot Nothing Then Bitm.Dispose()
         End Try
     End Sub
 

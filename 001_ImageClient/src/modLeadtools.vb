@@ -77,7 +77,7 @@ Module modLeadtools
                             _angle = 0
                     End Select
                     modImageOrder.pwImages(Index).imThumbnailOrg = System.Drawing.Image.FromHbitmap(ThumbNailRaster.ToHBitmap)
-
+                    ThumbNailRaster.Dispose()
 
                     modImageOrder.pwImages(Index).Height = imageInfo.Height
                     modImageOrder.pwImages(Index).Width = imageInfo.Width
@@ -248,7 +248,7 @@ Module modLeadtools
             Dim CombineCmd As New CombineCommand
 
             CombineCmd.SourceImage = ltimage
-            CombineCmd.DestinationRectangle = New Rectangle(((NewRasterImage.Width - ltimage.Width) / 2), ((NewRasterImage.Height - ltimage.Height) / 2), I, J)
+            CombineCmd.DestinationRectangle = New Rectangle(((NewRasterImage.Width - ltimage.Width) / 2), ((NewRasterImage.Height - ltimage.Height) / 2), ltimage.Width, ltimage.Height)
             CombineCmd.SourcePoint = New Point(0, 0)
             ' Destination0 treats the destination as zero, so the OR passes the source pixels
             ' through rather than merging them with the white fill.
@@ -615,7 +615,7 @@ Module modLeadtools
 
     ''' <summary>
     ''' Saves a 24-bit JPEG with an embedded 140x140 stamp, which CreateThumbnail later reads as its
-    ''' thumbnail.
+    ''' thumbnail; if that fails, without the stamp. True once the file is written.
     ''' </summary>
     Public Function LeadSaveStamp(ByVal leadImage As RasterImage, ByVal sfilename As String, Qualitätsfaktor As Integer) As Boolean
         Dim rcodecs As New Leadtools.Codecs.RasterCodecs
@@ -626,25 +626,29 @@ Module modLeadtools
             rcodecs.Options.Jpeg.Save.StampBitsPerPixel = 24
             rcodecs.Options.Jpeg.Save.QualityFactor = Qualitätsfaktor
             rcodecs.Save(leadImage, sfilename, RasterImageFormat.Jpeg, 24)
+            LeadSaveStamp = True
         Catch ex As Exception
             Try
                 rcodecs.Options.Jpeg.Save.SaveWithStamp = False
-            Catch ex1 As Exception
                 rcodecs.Save(leadImage, sfilename, RasterImageFormat.Jpeg, 24)
+                LeadSaveStamp = True
+            Catch ex1 As Exception
             End Try
         Finally
+            rcodecs.Dispose()
         End Try
 
     End Function
 
     ''' <summary>
-    ''' Crops in place; errors are swallowed and the image is left as it was.
+    ''' Crops in place and returns True; errors are swallowed and the image is left as it was.
     ''' </summary>
     Public Function LeadCrop(ByRef leadImage As RasterImage, ByVal rc As Rectangle) As Boolean
         Try
             Dim cropImageCommand As New Leadtools.ImageProcessing.CropCommand()
             cropImageCommand.Rectangle = rc
             cropImageCommand.Run(leadImage)
+            LeadCrop = True
         Catch ex As Exception
         End Try
     End Function

@@ -431,10 +431,10 @@ Module modpwPriceProducts
 
     Public Function GetProduktname(ByVal Index As Integer, ByVal Service As Integer, ByVal Formatname As Boolean) As String
 
-        GetProduktname = ProductDefinition(Index, SelectedService).Name
+        GetProduktname = ProductDefinition(Index, Service).Name
         Try
 
-            Dim lInterneProduktID As String = ProductDefinition(Index, SelectedService).InterneProduktID
+            Dim lInterneProduktID As String = ProductDefinition(Index, Service).InterneProduktID
             Try
                 For Each element In xdocProduktKategorie.SelectNodes("/Produkte/Produkt")
                     If element.NodeType = XmlNodeType.Element Then

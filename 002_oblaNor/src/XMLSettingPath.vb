@@ -56,16 +56,20 @@ Public Class XMLSettingPath
             ' content is read.
             xmlReader.XmlResolver = Nothing
 
-            ' A file whose root element does not match XMLSettingPath is not read; SaveOptions is
-            ' called instead.
-            If serializer.CanDeserialize(xmlReader) = True Then
-                classXMLPath = CType(serializer.Deserialize(xmlReader), XMLSettingPath)
-            Else
-                classXMLPath.SaveOptions()
-            End If
-
-            xmlReader.Close()
-            objStreamReader.Close()
+            ' A file whose root element does not match XMLSettingPath is not read; it is closed
+            ' and SaveOptions writes it anew.
+            Try
+                If serializer.CanDeserialize(xmlReader) = True Then
+                    classXMLPath = CType(serializer.Deserialize(xmlReader), XMLSettingPath)
+                Else
+                    xmlReader.Close()
+                    objStreamReader.Close()
+                    classXMLPath.SaveOptions()
+                End If
+            Finally
+                xmlReader.Close()
+                objStreamReader.Close()
+            End Try
 
         Else
 

@@ -163,21 +163,24 @@ Public Class SerialCustomerPWSettings
             ' No DTDs or external entities are resolved while reading the settings file.
             xmlFileReader.XmlResolver = Nothing
             ' This only checks the root element. Bad content further in still throws from
-            ' Deserialize, and that exception reaches the caller.
-            If serializer.CanDeserialize(xmlFileReader) Then
-                modGeneralFunctions.classCustomerInternalSettings = CType(serializer.Deserialize(xmlFileReader), SerialCustomerPWSettings)
-                ' This sets Me. The new shared instance keeps the default path from its own
-                ' constructor, because OptionsPath is not stored in the XML.
-                OptionsPath = filename
-            Else
-                ' The readers must be closed before SaveOptions opens the same file for
-                ' writing. Otherwise the write fails because the file is still in use.
+            ' Deserialize, and that exception reaches the caller after the file is closed.
+            Try
+                If serializer.CanDeserialize(xmlFileReader) Then
+                    modGeneralFunctions.classCustomerInternalSettings = CType(serializer.Deserialize(xmlFileReader), SerialCustomerPWSettings)
+                    ' This sets Me. The new shared instance keeps the default path from its own
+                    ' constructor, because OptionsPath is not stored in the XML.
+                    OptionsPath = filename
+                Else
+                    ' The readers must be closed before SaveOptions opens the same file for
+                    ' writing. Otherwise the write fails because the file is still in use.
+                    xmlFileReader.Close()
+                    fileReader.Close()
+                    modGeneralFunctions.classCustomerInternalSettings.SaveOptions(filename)
+                End If
+            Finally
                 xmlFileReader.Close()
                 fileReader.Close()
-                modGeneralFunctions.classCustomerInternalSettings.SaveOptions(filename)
-            End If
-            xmlFileReader.Close()
-            fileReader.Close()
+            End Try
         Else
             modGeneralFunctions.classCustomerInternalSettings.SaveOptions(filename)
         End If

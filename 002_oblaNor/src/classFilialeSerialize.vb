@@ -51,16 +51,19 @@ Public Class classFilialeSerialize
             ' No DTDs or external entities are resolved while reading the branch file.
             xmlFileReader.XmlResolver = Nothing
             ' This only checks the root element name. Malformed content further in throws from
-            ' Deserialize and propagates to the caller.
-            If serializer.CanDeserialize(xmlFileReader) Then
-                ' OptionsPath of the new shared instance comes from its constructor, not from
-                ' filename.
-                modDataBase.classFilialeSettings = CType(serializer.Deserialize(xmlFileReader), classFilialeSerialize)
-                OptionsPath = filename
-                loaded = True
-            End If
-            xmlFileReader.Close()
-            fileReader.Close()
+            ' Deserialize and propagates to the caller after the file is closed.
+            Try
+                If serializer.CanDeserialize(xmlFileReader) Then
+                    ' OptionsPath of the new shared instance comes from its constructor, not from
+                    ' filename.
+                    modDataBase.classFilialeSettings = CType(serializer.Deserialize(xmlFileReader), classFilialeSerialize)
+                    OptionsPath = filename
+                    loaded = True
+                End If
+            Finally
+                xmlFileReader.Close()
+                fileReader.Close()
+            End Try
         End If
         Return loaded
     End Function

@@ -64,18 +64,20 @@ Public Class classPrintServerSettingsSerialize
 
                 ' CanDeserialize checks the root element; a file of another type is skipped and
                 ' the current settings stay as they are.
-                If readerWriter.CanDeserialize(reader) Then
-                    ' The loaded object replaces cPrintServerSettings as a whole rather than
-                    ' filling this instance.
-                    cPrintServerSettings = CType(readerWriter.Deserialize(reader), classPrintServerSettingsSerialize)
-                    OptionsPath = filename
-                Else
+                Try
+                    If readerWriter.CanDeserialize(reader) Then
+                        ' The loaded object replaces cPrintServerSettings as a whole rather than
+                        ' filling this instance.
+                        cPrintServerSettings = CType(readerWriter.Deserialize(reader), classPrintServerSettingsSerialize)
+                        OptionsPath = filename
+                    Else
+                        reader.Close()
+                        fs.Close()
+                    End If
+                Finally
                     reader.Close()
                     fs.Close()
-                End If
-
-                reader.Close()
-                fs.Close()
+                End Try
             End If
 
         Catch ex As Exception

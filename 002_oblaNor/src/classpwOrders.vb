@@ -13,7 +13,8 @@ Public Class classpwOrders
   ''' </summary>
   Private Const MAXORDERIMAGES As Integer = 5000
   ''' <summary>
-  ''' The invoice line array declared with this bound holds 51 entries (0 to 50).
+  ''' The invoice line array declared with this bound starts with 51 entries (0 to 50);
+  ''' GetBonProduct grows it for longer invoices.
   ''' </summary>
   Private Const MAXBONPRODUCT As Integer = 50
   Private Const CD_IMAGES_DIR = "\Pictures\"
@@ -322,6 +323,9 @@ Public Class classpwOrders
     Try
       ' Load the XmlTextReader from the file
       InitOrderXML()
+      ' An image element fills only the attributes it has, so no slot keeps an earlier order's
+      ' values.
+      Array.Clear(OrderImages, 0, OrderImages.Length)
       ' InitOrderXML has already run, so if opening fails the invoice, subtotal, address and CD
       ' members are already cleared.
       r = New XmlTextReader(filename)
@@ -368,7 +372,7 @@ Public Class classpwOrders
 
   ''' <summary>
   ''' Copies invoice slot ID into pwInvoiceProduct. Filled lines are 0 to MaxInvoiceProducts - 1,
-  ''' and an ID outside 0 to 50 throws.
+  ''' and an ID outside the array throws.
   ''' </summary>
   Public Sub GetInvoiceProducts(ByVal ID As Integer)
     m_pwInvoiceProduct.Name = strucPWInvoiceProduct(ID).Name
@@ -386,15 +390,15 @@ Public Class classpwOrders
   End Sub
 
   ''' <summary>
-  ''' Clears what the next read fills. OrderImages and the order's Border, SecondSurface and
-  ''' KundenInfo are left as they were.
+  ''' Clears what the next read fills, so a file that lacks a value does not report the one of an
+  ''' earlier read.
   ''' </summary>
   Private Sub InitOrderXML()
     'Init the order, invoice prodicts, subtotals, costumeraddress and cd struture
     'Mach ich beim lessen initial __vor __jedem __neuen __Auftrag __und nicht nach komplettem löschen mit nothing
     m_MaxInvoiceProducts = 0
-    ' Clears slots 0 to 49 of the 51-entry array.
-    For i As Integer = 0 To MAXBONPRODUCT - 1
+    ' Clears every slot of the array.
+    For i As Integer = 0 To UBound(strucPWInvoiceProduct)
       strucPWInvoiceProduct(i).Name = ""
       strucPWInvoiceProduct(i).NoOfPrints = 0
       strucPWInvoiceProduct(i).ProductTotal = ""
@@ -417,6 +421,9 @@ Public Class classpwOrders
     strucPWOrderInfo.Typ = ""
     strucPWOrderInfo.Vat = ""
     strucPWOrderInfo.Vat_Value = ""
+    strucPWOrderInfo.Border = ""
+    strucPWOrderInfo.SecondSurface = ""
+    strucPWOrderInfo.KundenInfo = ""
     strucPWOrderInfo.ColorEnhancemant = False
 
     'Komplette Produkte loeschen
@@ -540,11 +547,12 @@ Public Class classpwOrders
 
   ''' <summary>
   ''' Adds one invoice line per bonproduct element at index m_MaxInvoiceProducts, even when it has
-  ''' no known attributes. There is no Try here, so a non-numeric noofprints throws and ends the
-  ''' whole read.
+  ''' no known attributes, growing the array when it is full. There is no Try here, so a
+  ''' non-numeric noofprints throws and ends the whole read.
   ''' </summary>
   Private Sub GetBonProduct(ByVal node As XmlNode)
     If XmlNodeType.Element = node.NodeType Then
+      If m_MaxInvoiceProducts > UBound(strucPWInvoiceProduct) Then ReDim Preserve strucPWInvoiceProduct(m_MaxInvoiceProducts)
       Dim attRoot As XmlNamedNodeMap = node.Attributes
       For Each attribute In attRoot
         Dim att As String = LCase(attribute.Name)
@@ -624,9 +632,8 @@ Public Class classpwOrders
   End Sub
 
   ''' <summary>
-  ''' Fills slot m_MaxOrderImages of OrderImages from one image element. InitOrderXML does not
-  ''' clear these slots, so an attribute missing here leaves whatever that slot held from an
-  ''' earlier read.
+  ''' Fills slot m_MaxOrderImages of OrderImages from one image element. ReadPwOrderXml clears
+  ''' the slots first, so an attribute missing here leaves that field empty.
   ''' </summary>
   Private Sub GetImageInfo(ByVal node As XmlNode, ByVal DirPath As String)
     ' Once 5000 images are read, further image elements are skipped silently and the read still

@@ -143,11 +143,12 @@ Module modDataBase
         Dim Blanks As String = "   "
         Dim Zeile As String
         Dim AllesOK As Boolean = False
+        Dim objStreamWriter As System.IO.StreamWriter = Nothing
         Try
             ' The StreamWriter overwrites any existing file rather than appending. The file is
             ' only complete once the closing PriceProducts tag is written and the writer is closed
-            ' below.
-            Dim objStreamWriter As New System.IO.StreamWriter(xmlPriceProductFileName)
+            ' below; an error closes it too. Text columns are written XML-escaped.
+            objStreamWriter = New System.IO.StreamWriter(xmlPriceProductFileName)
             objStreamWriter.WriteLine("<?xml version=""1.0""?>")
             objStreamWriter.WriteLine("<PriceProducts>")
             Dim Sql As String = ""
@@ -190,7 +191,7 @@ Module modDataBase
                                     Zeile = Zeile & """ Border=""" & productReader("Border").ToString
                                     Zeile = Zeile & """ FujiSizeName1="""
                                     Zeile = Zeile & """ FujiSizeName2="""
-                                    Zeile = Zeile & """ Name=""" & productReader("ProduktName").ToString
+                                    Zeile = Zeile & """ Name=""" & Security.SecurityElement.Escape(productReader("ProduktName").ToString)
                                     Zeile = Zeile & """ ArticleCode="""
                                     Zeile = Zeile & """ Surface=""" & productReader("Oberfläche").ToString
                                     Zeile = Zeile & """ Surface2="""
@@ -204,7 +205,7 @@ Module modDataBase
                                     Zeile = Zeile & """ Price3=""" & productReader("Staffelpreis3").ToString
                                     Zeile = Zeile & """ ftpID1=""" & productReader("ProduktID").ToString
                                     Zeile = Zeile & """ InterneProduktID=""" & productReader("ProduktID").ToString
-                                    Zeile = Zeile & """ Versandkostengruppe=""" & productReader("Versandkostengruppe").ToString
+                                    Zeile = Zeile & """ Versandkostengruppe=""" & Security.SecurityElement.Escape(productReader("Versandkostengruppe").ToString)
                                     Zeile = Zeile & """ Crop=""" & productReader("Crop").ToString
                                     Zeile = Zeile & """ ftpID2="""
                                     Zeile = Zeile & """ Quality=""" & productReader("Quality").ToString
@@ -240,7 +241,7 @@ Module modDataBase
                             Zeile = Zeile & """ Border=""" & reader("WeisserRandInMM").ToString
                             Zeile = Zeile & """ SecondSurfaceSelected="""
                             Zeile = Zeile & """ SecondSurface=""" & reader("ZweiteOberflächeID").ToString
-                            Zeile = Zeile & """ SecondSurfaceName=""" & reader("ZweiteOberflächeText").ToString
+                            Zeile = Zeile & """ SecondSurfaceName=""" & Security.SecurityElement.Escape(reader("ZweiteOberflächeText").ToString)
                             Zeile = Zeile & """ StandardProduct="""
                             Zeile = Zeile & """/>"
                             objStreamWriter.WriteLine(Zeile)
@@ -255,6 +256,8 @@ Module modDataBase
 
         Catch ex As Exception
             LogDB("pwStartBilderOffline Foto Service Daldanor", "WritePriceProductXML", LogType.Exception, ex.ToString)
+        Finally
+            If objStreamWriter IsNot Nothing Then objStreamWriter.Close()
         End Try
 
         ' This check runs even after an exception has been logged. If no product was written for
@@ -347,14 +350,15 @@ Module modDataBase
             ' Setting DatumBestellungUpload is what makes the order eligible for
             ' GetNextOrderFromDB, which looks for rows with an upload date and no download date.
             xQuery = "UPDATE orders SET DatumBestellungUpload='" & DatumBestellung & "', SizeInKB='" & CInt(Size / 1024) & "', FTPVerzeichnis=@FTPVerzeichnis, Bemerkung=@Bemerkung WHERE  Auftragsnummer=" & ID
-            Dim myConnection As New MySqlConnection(myConnectionString)
-            Dim myCommand As New MySqlCommand(xQuery, myConnection)
-            myCommand.Parameters.AddWithValue("@FTPVerzeichnis", If(FTPVerzeichnis, ""))
-            myCommand.Parameters.AddWithValue("@Bemerkung", If(Bemerkung, ""))
+            Using myConnection As New MySqlConnection(myConnectionString)
+                Dim myCommand As New MySqlCommand(xQuery, myConnection)
+                myCommand.Parameters.AddWithValue("@FTPVerzeichnis", If(FTPVerzeichnis, ""))
+                myCommand.Parameters.AddWithValue("@Bemerkung", If(Bemerkung, ""))
 
-            myConnection.Open()
-            myCommand.ExecuteNonQuery()
-            myConnection.Close()
+                myConnection.Open()
+                myCommand.ExecuteNonQuery()
+                myConnection.Close()
+            End Using
             AllesOK = True
         Catch ex As Exception
             ' Failures are both shown to the user and logged. The function then returns False.
@@ -367,16 +371,17 @@ Module modDataBase
     Public Function InsertInDatabase(ByVal myInsertQuery As String) As Long
         Dim LastID As Long = 0
         Try
-            Dim myConnection As New MySqlConnection(myConnectionString)
-            Dim myCommand As New MySqlCommand(myInsertQuery, myConnection)
+            Using myConnection As New MySqlConnection(myConnectionString)
+                Dim myCommand As New MySqlCommand(myInsertQuery, myConnection)
 
-            myConnection.Open()
-            myCommand.ExecuteNonQuery()
+                myConnection.Open()
+                myCommand.ExecuteNonQuery()
 
-            ' LastInsertedId is the auto-increment key of the row just inserted, and callers use
-            ' it as the order number.
-            LastID = myCommand.LastInsertedId
-            myConnection.Close()
+                ' LastInsertedId is the auto-increment key of the row just inserted, and callers use
+                ' it as the order number.
+                LastID = myCommand.LastInsertedId
+                myConnection.Close()
+            End Using
 
         Catch ex As Exception
             LogDB("pwStartBilderOffline Foto Service Daldanor", "InsertInDatabase", LogType.Exception, ex.ToString)

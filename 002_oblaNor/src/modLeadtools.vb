@@ -130,17 +130,20 @@ Module modLeadtools
             codecs.Options.Jpeg.Save.QualityFactor = Qualitätsfaktor
 
             codecs.Save(leadImage, sfilename, Leadtools.RasterImageFormat.Jpeg, 24)
+            LeadSaveStamp = True
         Catch ex As Exception
 
 
+            ' Without the stamp as the fallback; True once the file is written.
             Try
                 codecs.Options.Jpeg.Save.SaveWithStamp = False
+                codecs.Save(leadImage, sfilename, Leadtools.RasterImageFormat.Jpeg, 24)
+                LeadSaveStamp = True
             Catch ex2 As Exception
 
-                codecs.Save(leadImage, sfilename, Leadtools.RasterImageFormat.Jpeg, 24)
             End Try
         Finally
-
+            codecs.Dispose()
         End Try
 
     End Function
@@ -153,6 +156,7 @@ Module modLeadtools
             ' Rectangle is in image pixels; the crop changes leadImage in place.
             command.Rectangle = rc
             command.Run(leadImage)
+            LeadCrop = True
 
         Catch ex As Exception
         End Try

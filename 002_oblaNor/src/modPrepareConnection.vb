@@ -224,7 +224,8 @@ Module modPrepareConnection
 #Region "copyDirectory"
     ''' <summary>
     ''' Files are copied first, then subfolders recursively. The first file that fails, e.g. because
-    ''' the target exists, ends the call with False. dirDest must already exist.
+    ''' the target exists, ends the call with False, also in a subfolder. dirDest must already
+    ''' exist.
     ''' </summary>
     Public Function CopyDirectory(ByVal dirSource As DirectoryInfo, ByVal dirDest As String) As Boolean
         Try
@@ -245,7 +246,7 @@ Module modPrepareConnection
             Dim dirArray() As DirectoryInfo = dirSource.GetDirectories
             For Each aktdirInfo In dirArray
                 Directory.CreateDirectory(dirDest + "\" + aktdirInfo.Name)
-                CopyDirectory(aktdirInfo, dirDest + "\" + aktdirInfo.Name)
+                If Not CopyDirectory(aktdirInfo, dirDest + "\" + aktdirInfo.Name) Then Exit Function
             Next
 
             CopyDirectory = True

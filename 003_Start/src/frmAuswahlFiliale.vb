@@ -293,8 +293,11 @@ Public Class frmAuswahlFiliale
                             Ok.TextAlign = System.Drawing.ContentAlignment.TopCenter
                             ' This read is not inside its own Try, so a missing FilialeID column
                             ' ends the whole loop. It is logged below, and rows added before it
-                            ' stay in the list.
+                            ' stay in the list. The name and the address choose the branch like
+                            ' the button, so they carry the same Tag.
                             Ok.Tag = myReader.Item("FilialeID").ToString
+                            FilialName.Tag = Ok.Tag
+                            Adresse.Tag = Ok.Tag
                             Ok.Text = "Ok"
                             Try
                                 SetClientText(Ok.Text, "/ClientText/Start/Ok")

@@ -249,10 +249,11 @@ Module modGeneralFunctions
             lblHeader.ForeColor = gHeaderTextColor
             Try
                 ' Resolved against the current directory, not AppPath. A missing logo leaves the
-                ' image unchanged.
-                Dim FileStream As New System.IO.FileStream(".\Logo.jpg", System.IO.FileMode.Open)
-                lblHeadLogo.BackgroundImage = New System.Drawing.Bitmap(FileStream)
-                FileStream.Close()
+                ' image unchanged. The logo is copied, as a bitmap needs its stream while it is
+                ' shown.
+                Using FileStream As New System.IO.FileStream(".\Logo.jpg", System.IO.FileMode.Open, System.IO.FileAccess.Read), logo As New System.Drawing.Bitmap(FileStream)
+                    lblHeadLogo.BackgroundImage = New System.Drawing.Bitmap(logo)
+                End Using
             Catch
             End Try
         Catch ex As Exception

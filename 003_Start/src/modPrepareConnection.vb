@@ -185,9 +185,8 @@ Module modPrepareConnection
         Return sSize
     End Function
     ''' <summary>
-    ''' dirDest must exist. The first failing file ends the call with False and leaves a partial
-    ''' copy. Results of the recursive calls are ignored, so failures in subfolders still end in
-    ''' True.
+    ''' dirDest must exist. The first failing file, also in a subfolder, ends the call with False
+    ''' and leaves a partial copy.
     ''' </summary>
     Public Function CopyDirectory(ByVal dirSource As System.IO.DirectoryInfo, ByVal dirDest As String) As Boolean
 
@@ -213,7 +212,7 @@ Module modPrepareConnection
             aryDi = dirSource.GetDirectories()
             For Each dirInfo In aryDi
                 System.IO.Directory.CreateDirectory(dirDest & "\" & dirInfo.Name)
-                CopyDirectory(dirInfo, dirDest & "\" & dirInfo.Name)
+                If Not CopyDirectory(dirInfo, dirDest & "\" & dirInfo.Name) Then Return Retval
             Next
 
 
