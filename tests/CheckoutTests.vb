@@ -163,11 +163,18 @@ Public Class CheckoutTests
     Public Sub OrderNumberAddsAnOrdersRowAndTheOrderFileHoldsTheChoiceAndTheProcessedPhotos()
         NewClient()
         FillCustomer()
+        classCustomerInternalSettings.CustomerSettings.Info = "Hof ""3"" & Tor"
         AddPhoto("Fotos", "Panorama", "10x30", 2)
         pwImagesOrder(0).Rotate = 1
         AddPhoto("Fotos", "Standard", "10x15", 3)
         pwImagesOrder(1).CropRec = New Rectangle(300, 200, 600, 400)
         pwImagesOrder(1).FarbWert = FarbWerte.BW
+        ' A product that crops to its format crops an untouched photo too; a crop under the
+        ' product's 1800 pixels is not scaled down, however large the photo was.
+        AddPhoto("Fotos", "Standard", "10x15", 1)
+        pwImagesOrder(2).CropImageRec = New Rectangle(0, 200, 1200, 400)
+        AddPhoto("Fotos", "Standard", "10x15", 1, 3000, 2000)
+        pwImagesOrder(3).CropRec = New Rectangle(0, 500, 3000, 1000)
         Dim confirm As New frmOrderConfirm
         Assert.Equal(DialogResult.OK, ShowAndDo(confirm, Sub() confirm.btnOkay.PerformClick()))
 
@@ -183,7 +190,7 @@ Public Class CheckoutTests
         Assert.Equal(pwPriceTotal.Total.ToString, order.Attributes("Total").Value)
         Assert.Equal(2, doc.SelectNodes("//BonInfo/BonProduct").Count)
         Dim images = doc.SelectNodes("//ImageInfo/image")
-        Assert.Equal({"0000s.jpg", "0001s.jpg"}, {images(0).Attributes("pwFilename").Value, images(1).Attributes("pwFilename").Value})
+        Assert.Equal({"0000s.jpg", "0001s.jpg", "0002s.jpg", "0003s.jpg"}, {images(0).Attributes("pwFilename").Value, images(1).Attributes("pwFilename").Value, images(2).Attributes("pwFilename").Value, images(3).Attributes("pwFilename").Value})
         Assert.Equal({"2", "3"}, {images(0).Attributes("NoOfPrintsPerImage").Value, images(1).Attributes("NoOfPrintsPerImage").Value})
         Assert.Equal("10x15", images(1).Attributes("Formatname").Value)
         Assert.Equal("Foto Service Daldanor", doc.SelectSingleNode("//Shop/ShopAddress/@Shopname").Value)
@@ -196,6 +203,10 @@ Public Class CheckoutTests
             Dim pixel = cropped.GetPixel(cropped.Width \ 2, cropped.Height \ 2)
             Assert.True(Math.Abs(CInt(pixel.R) - pixel.G) < 8 And Math.Abs(CInt(pixel.G) - pixel.B) < 8)
         End Using
+        Using formatCropped As New Bitmap(Path.Combine("Order", "0002s.jpg")), large As New Bitmap(Path.Combine("Order", "0003s.jpg"))
+            Assert.Equal({1200, 400}, {formatCropped.Width, formatCropped.Height})
+            Assert.Equal({3000, 1000}, {large.Width, large.Height})
+        End Using
     End Sub
 
     <Fact>
@@ -203,7 +214,7 @@ Public Class CheckoutTests
         NewClient()
         FillCustomer()
         AddPhoto("Fotos", "Panorama", "10x30", 12)
-        OrderInfo(False, New ProgressBar, False)
+        Assert.True(OrderInfo(False, New ProgressBar, False))
         Dim order As New classpwOrders
         Assert.True(order.ReadPwOrderXml(".\Order\pw_OrderInfo.xml", ""))
         Assert.Equal("19", order.PWOrderInfo.Vat)
@@ -213,6 +224,20 @@ Public Class CheckoutTests
                      {image.Filename, image.CustomerFileName, image.NofOfPrints, image.Produktgruppe, image.Kategorie, image.Formatname, image.Fill})
         Assert.Equal("Muster", order.CustomerAdress.Name)
         Assert.Equal("Renrotra", order.ShopAddress.Ort)
+
+        ' A second order read into the same objects, by ImageClient and by oblaNor, reports
+        ' nothing of the first that it lacks.
+        Dim upload As New oblaNor.classpwOrders
+        Assert.True(upload.ReadPwOrderXml(".\Order\pw_OrderInfo.xml", ""))
+        File.WriteAllText("second.xml", "<pw_OrderInfo><OrderInfo><Order OrdernumberDB=""7""/></OrderInfo><ImageInfo><image pwFilename=""a.jpg""/></ImageInfo></pw_OrderInfo>")
+        Assert.True(order.ReadPwOrderXml(".\second.xml", ""))
+        Assert.Equal({"a.jpg", "", "", "", ""}, {order.OrderImages(0).Filename, order.OrderImages(0).Formatname & "", order.OrderImages(0).Fill & "", order.CustomerAdress.Vorname, order.ShopAddress.Ort})
+        Assert.True(upload.ReadPwOrderXml(".\second.xml", ""))
+        Assert.Equal({"a.jpg", "", "", ""}, {upload.OrderImages(0).Filename, upload.OrderImages(0).Fill & "", upload.PWOrderInfo.Border & "", upload.PWOrderInfo.KundenInfo & ""})
+
+        ' Without its folder the order file is not written, and OrderInfo says so.
+        Directory.Delete("Order", True)
+        Assert.False(OrderInfo(False, New ProgressBar, False))
     End Sub
 
     <Fact>
@@ -274,18 +299,18 @@ Public Class CheckoutTests
     End Function
 
     ''' <summary>A photo joined to the order as the overview leaves it: copied into Order\ with its product and count.</summary>
-    Private Sub AddPhoto(ByVal gruppe As String, ByVal kategorie As String, ByVal format As String, ByVal prints As Integer)
+    Private Sub AddPhoto(ByVal gruppe As String, ByVal kategorie As String, ByVal format As String, ByVal prints As Integer, Optional ByVal width As Integer = 1200, Optional ByVal height As Integer = 800)
         Dim i = maxImagesOrder
         Dim photo = Path.GetFullPath("photo" & i & ".jpg")
-        Using b As New Bitmap(1200, 800), g = Graphics.FromImage(b)
+        Using b As New Bitmap(width, height), g = Graphics.FromImage(b)
             g.Clear(Color.FromArgb(200, 40, 40))
             b.Save(photo, ImageFormat.Jpeg)
         End Using
         File.Copy(photo, Path.Combine("Order", i.ToString("00000") & ".jpg"))
         pwImages(i).SrcImagePath = photo
         pwImages(i).CustomerFilename = Path.GetFileName(photo)
-        pwImages(i).Width = 1200
-        pwImages(i).Height = 800
+        pwImages(i).Width = width
+        pwImages(i).Height = height
         MaxpwImagesIndex = i + 1
         pwImagesOrder(i).pwImagesIndex = i
         pwImagesOrder(i).Produkt = New pwProdukt With {.Produktgruppe = gruppe, .Kategorie = kategorie, .Formatname = format, .ProduktID = GetProduktID(gruppe, kategorie, format)}

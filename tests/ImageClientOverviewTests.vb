@@ -115,6 +115,7 @@ Public Class ImageClientOverviewTests
         Dim f = ShowOverview()
         Dim zoomed As Object() = Nothing
 
+        Dim rating As Color
         WhenOpen(Of frmEditImageProdukt)(
             Sub(d)
                 d.cboFormat.SelectedItem = "13x18"
@@ -123,6 +124,7 @@ Public Class ImageClientOverviewTests
                 d.trackZoom.Value = 50
                 Raise(d.trackZoom, "OnScroll", EventArgs.Empty)
                 zoomed = {wholeFrame, d.txtAuflösung.Text}
+                rating = d.txtAuflösung.BackColor
                 d.btnRotate.PerformClick()
                 d.btnRotateFrame.PerformClick()
                 d.radioBW.Checked = True
@@ -132,8 +134,10 @@ Public Class ImageClientOverviewTests
         Raise(f.gridBestellung, "OnCellContentClick", New DataGridViewCellEventArgs(1, 0))
         If DialogFailure IsNot Nothing Then Throw DialogFailure
 
-        ' Halving the frame halves the resolution the quality text shows.
+        ' Halving the frame halves the resolution the quality text shows; 998 pixels are too few
+        ' for the chosen 13x18 (quality 2100), though enough for the stored 10x15 (1800).
         Assert.Equal({" (2801x1996)", " (1400x998)"}, zoomed)
+        Assert.Equal(Color.Red, rating)
         Assert.Equal("103", pwImagesOrder(0).Produkt.ProduktID)
         Assert.Equal(1, pwImagesOrder(0).Rotate)
         Assert.Equal(FarbWerte.BW, pwImagesOrder(0).FarbWert)
@@ -154,12 +158,17 @@ Public Class ImageClientOverviewTests
         Dim f = ShowOverview()
         f.gridBestellung.CurrentCell = f.gridBestellung.Rows(0).Cells(2)
 
+        ' Whole motif sizes the viewer to the 18x13 format.
+        Dim fitted As Double
         WhenOpen(Of frmEditImageProdukt)(
             Sub(d)
+                d.chkFit.Checked = True
+                fitted = d.ltBigThumb.Width / d.ltBigThumb.Height
                 d.btnRotate.PerformClick()
                 d.btnCancel.PerformClick()
             End Sub)
         BildBearbeiten(f, 2)
+        Assert.Equal(178 / 127, fitted, 1)
         Assert.Equal(0, pwImagesOrder(0).Rotate)
         Assert.True(pwImagesOrder(0).CropRec.IsEmpty)
 
@@ -278,8 +287,59 @@ Public Class ImageClientOverviewTests
     End Sub
 
     <Fact>
+    Public Sub APhotoWhoseFileCannotBeCopiedKeepsItsChoiceAndGetsNoRow()
+        Choose(0, "a.jpg", Color.Red, "Fotos", "Standard", "10x15", 1)
+        Choose(1, "b.jpg", Color.Blue, "Fotos", "Standard", "10x15", 1)
+        File.Delete("b.jpg")
+        Dim f = ShowOverview()
+        Assert.Equal({"a.jpg"}, Column(f, 2))
+        Assert.True(pwImages(1).HasProduct)
+
+        Choose(2, "c.jpg", Color.Green, "Fotos", "Standard", "10x15", 1)
+        File.Delete("c.jpg")
+        DoUpdateGridBestellung(f)
+        Assert.Equal({"a.jpg"}, Column(f, 2))
+        Assert.True(pwImages(2).HasProduct)
+    End Sub
+
+    <Fact>
+    Public Sub ANewOrderReadsTheExifOfItsPhotosAgain()
+        File.WriteAllBytes("a.jpg", ExifJpeg("Kamera 1.0"))
+        File.WriteAllBytes("b.jpg", ExifJpeg("Adobe Photoshop"))
+        GetExifData_GetManufacturerNET(Path.GetFullPath("a.jpg"), 0)
+        Assert.False(pwImages(0).Adobe)
+        InitPWImages()
+        GetExifData_GetManufacturerNET(Path.GetFullPath("b.jpg"), 0)
+        Assert.True(pwImages(0).Adobe)
+    End Sub
+
+    <Fact>
+    Public Sub PriceFileWrittenBackReadsTheSameProductsAndAFailedWriteIsReported()
+        ProductDefinition(1, 0).Name = "10x15 & ""matt"""
+        pwPriceProducts.WriteXML("written.xml")
+        For i = 0 To MaxProductDefinition(0) - 1
+            ProductDefinition(i, 0).InterneProduktID = ""
+            ProductDefinition(i, 0).Crop = 0
+            ProductDefinition(i, 0).versandkostengruppe = ""
+        Next
+        IndexCD(0).IndexNoThumbs = 0
+        pwPriceProducts.ReadXML("written.xml")
+        Assert.Equal(6, MaxProductDefinition(0))
+        Assert.Equal({"10x15 & ""matt""", "102", "1", "Brief"}, {ProductDefinition(1, 0).Name, ProductDefinition(1, 0).InterneProduktID, CStr(ProductDefinition(1, 0).Crop), ProductDefinition(1, 0).versandkostengruppe})
+        Assert.Equal(20, IndexCD(0).IndexNoThumbs)
+        Assert.ThrowsAny(Of Exception)(Sub() pwPriceProducts.WriteXML(Path.Combine("missing", "written.xml")))
+    End Sub
+
+    <Fact>
     Public Sub PriceListFromTheOverviewShowsProductsTermsAddressAndOpeningHours()
         Choose(0, "a.jpg", Color.Red, "Fotos", "Standard", "10x15", 1)
+        ' A product of the branch without a price definition gets no row and shifts no other row.
+        Dim unknown = xdocProduktKategorie.CreateElement("Produkt")
+        unknown.SetAttribute("Produktgruppe", "Fotos")
+        unknown.SetAttribute("Kategorie", "Standard")
+        unknown.SetAttribute("ProduktName", "11x17")
+        unknown.SetAttribute("InterneProduktID", "999")
+        xdocProduktKategorie.DocumentElement.PrependChild(unknown)
         Dim f = ShowOverview()
         Dim products As String() = Nothing, terms As String() = Nothing, address As String() = Nothing, hours As String = Nothing
         WhenOpen(Of FrmInfo)(
@@ -302,7 +362,9 @@ Public Class ImageClientOverviewTests
 
         Assert.Contains(String.Join("|", "    10x15", GetCurrency(0.25), "50", GetCurrency(0.2), "100", GetCurrency(0.17), "200", GetCurrency(0.14)), products)
         Assert.Contains(String.Join("|", "    13x18", GetCurrency(0.49), "25", GetCurrency(0.39), "50", GetCurrency(0.35), "", ""), products)
+        Assert.Contains(String.Join("|", "    10x30", GetCurrency(1.99), "10", GetCurrency(1.79), "", "", "", ""), products)
         Assert.Contains("Grundpreis:|" & GetCurrency(1.5), products)
+        Assert.DoesNotContain(products, Function(row) row.Contains("11x17"))
         Assert.Equal(File.ReadAllLines(Path.Combine(OutDir, "agb.txt")), terms)
         Assert.Contains(address, Function(line) line.EndsWith("Foto Service Daldanor"))
         Assert.Contains(address, Function(line) line.EndsWith("12345 Renrotra"))
@@ -341,6 +403,26 @@ Public Class ImageClientOverviewTests
         pwImages(index).NoOfPrintsPerImage = count
         MaxpwImagesIndex = Math.Max(MaxpwImagesIndex, index + 1)
     End Sub
+
+    ''' <summary>A small JPEG whose EXIF names a camera maker and the given software.</summary>
+    Private Shared Function ExifJpeg(ByVal software As String) As Byte()
+        Dim make = System.Text.Encoding.ASCII.GetBytes("Test" & vbNullChar)
+        Dim soft = System.Text.Encoding.ASCII.GetBytes(software & vbNullChar)
+        ' TIFF header, then IFD0 with Make and Software (ASCII, their text after the IFD at 38).
+        Dim tiff As New List(Of Byte)({&H49, &H49, &H2A, 0, 8, 0, 0, 0, 2, 0})
+        tiff.AddRange({&HF, 1, 2, 0}) : tiff.AddRange(BitConverter.GetBytes(make.Length)) : tiff.AddRange(BitConverter.GetBytes(38))
+        tiff.AddRange({&H31, 1, 2, 0}) : tiff.AddRange(BitConverter.GetBytes(soft.Length)) : tiff.AddRange(BitConverter.GetBytes(38 + make.Length))
+        tiff.AddRange({0, 0, 0, 0})
+        tiff.AddRange(make) : tiff.AddRange(soft)
+        Dim app1 As New List(Of Byte)({&HFF, &HE1, CByte((tiff.Count + 8) >> 8), CByte((tiff.Count + 8) And 255)})
+        app1.AddRange(System.Text.Encoding.ASCII.GetBytes("Exif" & vbNullChar & vbNullChar))
+        app1.AddRange(tiff)
+        Using photo As New Bitmap(600, 400), stream As New MemoryStream
+            photo.Save(stream, ImageFormat.Jpeg)
+            Dim jpeg = stream.ToArray()
+            Return jpeg.Take(2).Concat(app1).Concat(jpeg.Skip(2)).ToArray()
+        End Using
+    End Function
 
     Private Shared Function ShowOverview() As frmBestelluebersicht
         Dim f As New frmBestelluebersicht

@@ -98,16 +98,32 @@ Public Class ImageClientStartTests
         Photo(photos, "c.tiff", 600, 900, ImageFormat.Tiff)
         File.WriteAllText(Path.Combine(photos, "d.txt"), "")
         Using form = SelectionOn(folder)
-            Dim node = form.ExplorerTree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = "/")
-            For Each part In photos.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
-                node.Expand()
-                node = node.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = part)
-            Next
-            Raise(form.ExplorerTree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+            ClickFolder(form, photos)
             Dim panels = Thumbnails(form)
             Assert.Equal("Anzahl Bilder: 3", form.lblThumbHeader.Text)
             Assert.Equal({"a.jpg", "b.bmp", "c.tiff"}, panels.Select(Function(p) p.Controls(0).Text))
             Assert.All(panels, Sub(p) Assert.InRange(CType(p.Controls(1), PictureBox).Image.Width, 1, 116))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFolderChosenWhileAnotherStillLoadsGetsAllItsThumbnails()
+        ' The last photo is so large that its worker is still busy when the other folder shows.
+        Dim folder = LoadedClient()
+        For i = 1 To 3
+            Photo(folder, "p" & i & ".jpg", 1200, 800, ImageFormat.Jpeg)
+        Next
+        Photo(folder, "z.jpg", 12000, 8000, ImageFormat.Jpeg)
+        Dim small = Directory.CreateDirectory(Path.Combine(folder, "Urlaub")).FullName
+        Photo(small, "a.jpg", 1200, 800, ImageFormat.Jpeg)
+        Photo(small, "b.jpg", 1200, 800, ImageFormat.Jpeg)
+        Using form = SelectionOn(folder)
+            Dim large = form.FlowLayoutPanel1.Controls.Cast(Of Control).ToArray()
+            Assert.True(WaitFor(Function() CType(large(2).Controls(1), PictureBox).Image IsNot Nothing AndAlso (form.BackgroundWorkerCreateThumb1.IsBusy Or form.BackgroundWorkerCreateThumb2.IsBusy), 60))
+            ClickFolder(form, small)
+            Dim panels = Thumbnails(form)
+            Assert.Equal(2, panels.Length)
+            Assert.All(panels, Sub(p) Assert.NotNull(CType(p.Controls(1), PictureBox).Image))
         End Using
     End Sub
 
@@ -291,6 +307,16 @@ Public Class ImageClientStartTests
         form.Show()
         Return form
     End Function
+
+    ''' <summary>Opens the tree down to the folder and clicks it, as a user chooses a folder.</summary>
+    Private Sub ClickFolder(ByVal form As frmSelectImages, ByVal folder As String)
+        Dim node = form.ExplorerTree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = "/")
+        For Each part In folder.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
+            node.Expand()
+            node = node.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = part)
+        Next
+        Raise(form.ExplorerTree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+    End Sub
 
     ''' <summary>The folder's thumbnail panels once the background workers have filled them.</summary>
     Private Function Thumbnails(ByVal form As frmSelectImages) As Control()

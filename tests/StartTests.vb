@@ -13,10 +13,15 @@ Public Class StartTests
     <Fact>
     Public Sub WritersLeaveTheFourDataFilesOfTheBranchInTheCurrentFolder()
         Dim folder = ScratchFolder()
-        Start.modDataBase.WriteFilialeXML(10, "Renrotra")
-        Start.modDataBase.WritePriceProductKategorieXML(10, "Renrotra")
-        Start.modDataBase.WriteVersandkostengruppeXML(10)
-        Start.modDataBase.WritePriceProductXML(10, "Renrotra")
+        Execute("UPDATE produkte SET ProduktName='30x45 & ""Rahmen""' WHERE ProduktID=106")
+        Try
+            Start.modDataBase.WriteFilialeXML(10, "Renrotra")
+            Start.modDataBase.WritePriceProductKategorieXML(10, "Renrotra")
+            Start.modDataBase.WriteVersandkostengruppeXML(10)
+            Start.modDataBase.WritePriceProductXML(10, "Renrotra")
+        Finally
+            Execute("UPDATE produkte SET ProduktName='30x45' WHERE ProduktID=106")
+        End Try
 
         Dim filiale As New XmlDocument
         filiale.Load(Path.Combine(folder, "Filiale.xml"))
@@ -43,6 +48,7 @@ Public Class StartTests
         Assert.Equal("10x15", produkt.Attributes("Name").Value)
         Assert.Equal("Brief", produkt.Attributes("Versandkostengruppe").Value)
         Assert.Equal("20", preise.SelectSingleNode("/PriceProducts/Service1/Indexprint/@IndexNoThumbs").Value)
+        Assert.Equal("30x45 & ""Rahmen""", preise.SelectSingleNode("/PriceProducts/Service1/product[@InterneProduktID='106']/@Name").Value)
         Assert.NotNull(preise.SelectSingleNode("/PriceProducts/Service2/Handling"))
     End Sub
 
@@ -88,6 +94,20 @@ Public Class StartTests
         Finally
             Execute("UPDATE produkte SET FilialeID='Renrotra' WHERE FilialeID='Renrotra-'")
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ABranchIsChosenByItsButtonNameOrAddress()
+        For Each part In {0, 1, 2}
+            Start.modGeneralFunctions.gFilialeID = Nothing
+            Using f As New Start.frmAuswahlFiliale
+                f.Show()
+                Dim row = f.FlowLayoutPanel1.Controls(0)
+                row.Controls(part).GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(row.Controls(part), {EventArgs.Empty})
+                Assert.Equal(Windows.Forms.DialogResult.OK, f.DialogResult)
+            End Using
+            Assert.Equal("Renrotra", Start.modGeneralFunctions.gFilialeID)
+        Next
     End Sub
 
     <Fact>

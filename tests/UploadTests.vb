@@ -115,6 +115,44 @@ Public Class UploadTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub OblaNorsImageAndCopyHelpersReportWhetherTheyDidTheirWork()
+        Dim folder = ScratchFolder()
+        Using photo As New Bitmap(400, 300)
+            photo.Save("photo.jpg", Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim image = New Leadtools.Codecs.RasterCodecs().Load(Path.GetFullPath("photo.jpg"))
+        Assert.True(oblaNor.modLeadtools.LeadCrop(image, New Rectangle(0, 0, 200, 100)))
+        Assert.True(oblaNor.modLeadtools.LeadSaveStamp(image, Path.GetFullPath("cropped.jpg"), 14))
+        Using cropped As New Bitmap("cropped.jpg")
+            Assert.Equal(200, cropped.Width)
+        End Using
+
+        ' A file that already stands in a subfolder of the target fails the copy.
+        Directory.CreateDirectory(Path.Combine("source", "sub"))
+        File.WriteAllText(Path.Combine("source", "sub", "a.txt"), "a")
+        Directory.CreateDirectory(Path.Combine("target", "sub"))
+        File.WriteAllText(Path.Combine("target", "sub", "a.txt"), "b")
+        Assert.False(oblaNor.modPrepareConnection.CopyDirectory(New DirectoryInfo("source"), Path.Combine(folder, "target")))
+        Assert.False(Start.modPrepareConnection.CopyDirectory(New DirectoryInfo("source"), Path.Combine(folder, "target")))
+    End Sub
+
+    <Fact>
+    Public Sub OblaNorRewritesASettingsFileOfAnotherKindAndHoldsItsResources()
+        Dim file = AppDomain.CurrentDomain.SetupInformation.ApplicationBase & "pwXMLSettingPath.xml"
+        System.IO.File.WriteAllText(file, "<other/>")
+        Try
+            oblaNor.modGeneralFunctions.classXMLPath.LoadOptions()
+            Dim written As New Xml.XmlDocument
+            written.Load(file)
+            Assert.Equal("XMLSettingPath", written.DocumentElement.Name)
+        Finally
+            System.IO.File.Delete(file)
+        End Try
+        Assert.NotNull(oblaNor.My.Resources.Resources.HeaderMiddle1)
+        Assert.NotNull(oblaNor.My.Resources.Resources.pwFTPSending)
+    End Sub
+
     ''' <summary>An order waiting in the copy's Order folder as checkout leaves it: two photos and pw_OrderInfo.xml.</summary>
     Private Function MakeOrder(ByVal folder As String) As Long
         Start.modDataBase.WriteFilialeXML(10, "Renrotra")

@@ -655,6 +655,10 @@ Public Class frmSelectImages
             MainExeptionLog(Me.Name + " AddThumbsToControl BackgroundWorkerCreateThumb1_DoWork ex", ex.ToString())
             MainExeptionLog(Me.Name + " AddThumbsToControl  BackgroundWorkerCreateThumb1_DoWork CancleCreateThumb ", "  index = " & ThumbIndex1.ToString)
             Me.CancleCreateThumb = True
+        Finally
+            ' A run cancelled for another folder reports itself cancelled, so its result is
+            ' dropped.
+            e.Cancel = BackgroundWorkerCreateThumb1.CancellationPending
         End Try
     End Sub
     ' Fehlermeldung
@@ -663,7 +667,7 @@ Public Class frmSelectImages
             ' RunWorkerCompleted is raised on the UI thread, so the picture box is filled here.
             ' When CancleCreateThumb is set, or the run was cancelled for another folder, the
             ' result is not attached.
-            If Me.CancleCreateThumb = True Or BackgroundWorkerCreateThumb1.CancellationPending Then Exit Sub
+            If Me.CancleCreateThumb = True Or e.Cancelled Then Exit Sub
             AddThumbnail(CType(Me.FlowLayoutPanel1.Controls.Item(ThumbIndex1).Controls.Item(1), System.Windows.Forms.PictureBox), ThumbIndex1)
         Catch ex As Exception
             MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb1_RunWorkerCompleted BackgroundWorkerCreateThumb1_DoWork ex1", ex.ToString())
@@ -698,12 +702,16 @@ Public Class frmSelectImages
             MainExeptionLog(Me.Name + " AddThumbsToControl BackgroundWorkerCreateThumb2_DoWork ex", ex.ToString())
             MainExeptionLog(Me.Name + " AddThumbsToControl  BackgroundWorkerCreateThumb2_DoWork CancleCreateThumb ", "  index = " & ThumbIndex2.ToString)
             Me.CancleCreateThumb = True
+        Finally
+            ' A run cancelled for another folder reports itself cancelled, so its result is
+            ' dropped.
+            e.Cancel = BackgroundWorkerCreateThumb2.CancellationPending
         End Try
     End Sub
     ' Fehlermeldung
     Private Sub BackgroundWorkerCreateThumb2_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerCreateThumb2.RunWorkerCompleted
         Try
-            If Me.CancleCreateThumb = True Or BackgroundWorkerCreateThumb2.CancellationPending Then Exit Sub
+            If Me.CancleCreateThumb = True Or e.Cancelled Then Exit Sub
             AddThumbnail(CType(Me.FlowLayoutPanel1.Controls.Item(ThumbIndex2).Controls.Item(1), System.Windows.Forms.PictureBox), ThumbIndex2)
         Catch ex As Exception
             MainExeptionLog(Me.Name + " BackgroundWorkerCreateThumb2_RunWorkerCompleted BackgroundWorkerCreateThumb2_DoWork ex1", ex.ToString())

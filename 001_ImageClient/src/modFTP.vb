@@ -6,8 +6,8 @@ Module modFTP
 #Region "ftpOrder"
     ''' <summary>
     ''' Builds the whole order XML in the shared ftpXMLOrderInfo buffer and writes it once at the
-    ''' end. Returns False when an exception stops it; FinalizeFTP is then not reached, so no file
-    ''' is written. Only one order can be built at a time, since the buffer is module state.
+    ''' end. Returns False when the file is not written, also when an exception stops it before
+    ''' FinalizeFTP. Only one order can be built at a time, since the buffer is module state.
     ''' </summary>
     Public Function OrderInfo(ByVal StartUpload As Boolean, ByVal ProgressBar1 As ProgressBar, Cropping As Boolean) As Boolean
         Dim ftpCount, MaxImageSize As Integer
@@ -113,8 +113,7 @@ Module modFTP
             Next fileindex
 
 
-            FinalizeFTP()
-            OrderInfo = True
+            OrderInfo = FinalizeFTP()
 
         Catch ex As Exception
 
@@ -284,6 +283,7 @@ Exit_Function:
 
             sw.WriteLine(ftpXMLOrderInfo)
             sw.Close()
+            FinalizeFTP = True
 
         Catch ex As Exception
 
