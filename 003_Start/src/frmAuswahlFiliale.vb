@@ -54,15 +54,8 @@ Public Class frmAuswahlFiliale
                 Dim familyFont As System.Drawing.Font = New System.Drawing.Font("Arial", 10, System.Drawing.FontStyle.Regular)
 
                 Dim SQL As String
-                SQL = "SELECT * FROM Filialen WHERE ShopID='" & 10 & "' Order by PLZ"
+                SQL = "SELECT * FROM Filialen WHERE ShopID='" & ShopID & "' Order by PLZ"
 
-
-                Dim con As MySql.Data.MySqlClient.MySqlConnection
-                Dim cmd As MySql.Data.MySqlClient.MySqlCommand
-
-                'Establish sql Connection
-                con = New MySql.Data.MySqlClient.MySqlConnection(myConnectionString)
-                cmd = New MySql.Data.MySqlClient.MySqlCommand(SQL, con)
 
                 ' The Using blocks close the reader and the connection even when a row throws.
                 Using connection As New MySqlConnection(myConnectionString)
@@ -198,15 +191,8 @@ Public Class frmAuswahlFiliale
                 Dim familyFont2 As System.Drawing.Font = New System.Drawing.Font("Arial", 14, System.Drawing.FontStyle.Regular)
 
                 Dim SQL2 As String
-                SQL2 = "SELECT * FROM Filialen WHERE ShopID='" & 10 & "' "
+                SQL2 = "SELECT * FROM Filialen WHERE ShopID='" & ShopID & "' "
 
-
-                Dim con2 As MySql.Data.MySqlClient.MySqlConnection
-                Dim cmd2 As MySql.Data.MySqlClient.MySqlCommand
-
-                'Establish sql Connection
-                con2 = New MySql.Data.MySqlClient.MySqlConnection(myConnectionString)
-                cmd2 = New MySql.Data.MySqlClient.MySqlCommand(SQL2, con2)
 
                 Using connection As New MySqlConnection(myConnectionString)
                     Dim command As New MySqlCommand(SQL2, connection)

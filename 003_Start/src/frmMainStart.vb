@@ -26,14 +26,10 @@ Public Class frmMainStart
             Catch ex As Exception
             End Try
 
-            Try
-            Catch ex As Exception
-            End Try
-
-            Me.Icon = Icon.FromHandle(CType(ImageListIcons.Images(7), Bitmap).GetHicon)
+            Me.Icon = Icon.FromHandle(CType(ImageListIcons.Images(IconFromImageList), Bitmap).GetHicon)
             ProgrammIcon = Icon
 
-            Me.Text = "Foto Service Daldanor Bestellsoftware  10_1.0.17"
+            Me.Text = ProgrammText & " " & constVersion
             SetFormHeader(panelHeader, panelHeaderLogo, lblHeaderLogo, lblHeader)
             panelHeader.Left = (Me.Width - panelHeader.Width) / 2
             lblCenter.Text = "Die Software baut eine Verbindung zum Internet auf, um die aktuellen Produkt und Preisinformationen zu beziehen."
@@ -63,7 +59,7 @@ Public Class frmMainStart
         Try
             Dim DBVersion As String
             Try
-                DBVersion = GetVersion(10)
+                DBVersion = GetVersion(ShopID)
 
                 ' An empty version is taken as no server connection.
                 If (DBVersion.Length = 0) Then
@@ -71,18 +67,17 @@ Public Class frmMainStart
                     Exit Sub
                 End If
             Catch ex As Exception
-                LogDB("pwStartBilderOffline Foto Service Daldanor", "bgwVersion_DoWork GetVersion ex", LogType.Exception, ex.ToString)
+                LogDB(Programm, "bgwVersion_DoWork GetVersion ex", LogType.Exception, ex.ToString)
                 ' If the version query throws, the built-in version is assumed, so no download
                 ' runs and start-up goes on.
-                DBVersion = "10_1.0.17"
+                DBVersion = constVersion
             End Try
             StatusBGW = 0
 
             ' Any server version other than the one built in here triggers a download; if the
             ' download fails, the completed handler shows the no-connection message and ends.
-            If ("10_1.0.17" <> DBVersion) Then
-                Dim Res As Boolean = DownloadSoftware(DBVersion)
-                If Not Res Then
+            If (constVersion <> DBVersion) Then
+                If Not DownloadSoftware(DBVersion) Then
                     StatusBGW = 1
                     Exit Sub
                 End If
@@ -90,7 +85,7 @@ Public Class frmMainStart
 
 
         Catch ex As Exception
-            LogDB("pwStartBilderOffline Foto Service Daldanor", "bgwVersion_DoWork", LogType.Exception, ex.ToString)
+            LogDB(Programm, "bgwVersion_DoWork", LogType.Exception, ex.ToString)
         End Try
 
     End Sub
@@ -117,10 +112,10 @@ Public Class frmMainStart
         Try
             Dim FrmAuswahl As frmAuswahlFiliale
 
-            If "Renrotra".Length > 0 Then
-                gFilialeID = "Renrotra"
+            If constFilialeID.Length > 0 Then
+                gFilialeID = constFilialeID
 
-            ElseIf Not GetFilialen(10) Then
+            ElseIf Not GetFilialen(ShopID) Then
                 ' Fehler
                 StatusBGW = 1
                 Exit Sub
@@ -132,18 +127,18 @@ Public Class frmMainStart
 
             End If
             ' gFilialeID must be set before these calls; every file is written for that branch.
-            WriteFilialeXML(10, gFilialeID)
-            WritePriceProductKategorieXML(10, gFilialeID)
-            WriteVersandkostengruppeXML(10)
-            WritePriceProductXML(10, gFilialeID)
+            WriteFilialeXML(ShopID, gFilialeID)
+            WritePriceProductKategorieXML(ShopID, gFilialeID)
+            WriteVersandkostengruppeXML(ShopID)
+            WritePriceProductXML(ShopID, gFilialeID)
             ' Default order number 1 still starts the client. If the server number is 0 or less,
             ' no client is started.
             AuftragsID = 1
             If OnlyStarnberg Then
-                AuftragsID = GetAuftragsnummer(10, gFilialeID, 0)
+                AuftragsID = GetAuftragsnummer(ShopID, gFilialeID, 0)
             End If
         Catch ex As Exception
-            LogDB("pwStartBilderOffline Foto Service Daldanor", "TimerStart_Tick", LogType.Exception, ex.ToString)
+            LogDB(Programm, "TimerStart_Tick", LogType.Exception, ex.ToString)
         End Try
     End Sub
 
@@ -171,7 +166,7 @@ Public Class frmMainStart
                 p.StartInfo.Arguments = AuftragsID.ToString
                 p.Start()
             Catch ex As Exception
-                LogDB("pwStartBilderOffline Foto Service Daldanor", "WritePriceProductXML", LogType.Exception, ex.ToString)
+                LogDB(Programm, "WritePriceProductXML", LogType.Exception, ex.ToString)
             End Try
         End If
         End

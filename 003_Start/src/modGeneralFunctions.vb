@@ -224,14 +224,11 @@ Module modGeneralFunctions
             ' depend on.
             ChDrive(strDrive)
             Dim totalsize As ULong
-            Dim test As String
             totalsize = CULng(disk("Size"))
-            test = totalsize.ToString()
-            Dim totalSpaceIn_GB As Double = CLng(test) / oneGB
+            Dim totalSpaceIn_GB As Double = CLng(totalsize) / oneGB
             Dim freeSpaceInBytes As ULong
             freeSpaceInBytes = CULng(disk("FreeSpace"))
-            test = freeSpaceInBytes.ToString()
-            Dim freeSpaceIn_GB As Double = CLng(test) / oneGB
+            Dim freeSpaceIn_GB As Double = CLng(freeSpaceInBytes) / oneGB
             MainExeptionLog("CheckWorkDrive Driveletter:", strDrive & " TotalSize:" & Format(totalSpaceIn_GB, "#0.000GB") & " FreeSpace:" & Format(freeSpaceIn_GB, "#0.000GB") & "Totalsize: " & totalsize.ToString)
             spaceLeft = freeSpaceIn_GB
             strText = "Freier lokaler Speicherplatz(" & AppPath.Substring(0, 2) & ") " & freeSpaceIn_GB.ToString("#.00") & " GB"
@@ -261,7 +258,6 @@ Module modGeneralFunctions
         End Try
     End Sub
     Public Sub Link2Homepage(ByVal URL As String)
-        Dim HomepageLink As New Process
         Try
             Process.Start("http://" & URL)
         Catch ex As Exception

@@ -256,7 +256,7 @@ Module modPrepareConnection
             Next
             DownloadSoftware = True
         Catch ex As Exception
-            LogDB("pwStartBilderOffline Foto Service Daldanor", "DownloadSoftware", LogType.Exception, ex.ToString)
+            LogDB(Programm, "DownloadSoftware", LogType.Exception, ex.ToString)
         End Try
     End Function
 End Module
