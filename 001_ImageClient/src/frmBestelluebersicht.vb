@@ -37,8 +37,8 @@ Public Class frmBestelluebersicht
             SplitContainerGridBestellung.Panel1.BackColor = gBackcolor
             SplitContainerGridBestellung.Panel2.BackColor = gBackcolor
 
-            gridBestellung.Columns(6).DefaultCellStyle.WrapMode = DataGridViewTriState.True
-            gridBestellung.Columns(6).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            gridBestellung.Columns(GridCols.Auflösung).DefaultCellStyle.WrapMode = DataGridViewTriState.True
+            gridBestellung.Columns(GridCols.Auflösung).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
             ' The base price is shown only when the handling price is not zero.
             If Not Handling(0).Price = 0.0 Then
@@ -145,7 +145,7 @@ Public Class frmBestelluebersicht
             ' A click on any text column toggles the row's checkbox. Checking a row also loads its
             ' product into the combo boxes.
             If sender.currentcell.columnindex >= 2 Then
-                Cell = gridBestellung.Rows(index).Cells(0)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
                 ' An untouched checkbox cell holds Nothing, which converts to False here.
                 If Cell.Value Then
                     Cell.Value = False
@@ -153,7 +153,7 @@ Public Class frmBestelluebersicht
                     Cell.Value = True
                     Try
 
-                        Cell = gridBestellung.Rows(index).Cells(7)
+                        Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
 
 
                         Dim pwImagesIndex As Integer = Cell.Value
@@ -175,7 +175,7 @@ Public Class frmBestelluebersicht
 
             ' A click on the thumbnail opens the product editor for this entry through
             ' gEditpwImagexOrdersIndex.
-            Cell = gridBestellung.Rows(index).Cells(7)
+            Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
 
             gEditpwImagexOrdersIndex = Cell.Value
 
@@ -187,15 +187,15 @@ Public Class frmBestelluebersicht
 
                 Dim strProduktText As String = ""
 
-                Cell = gridBestellung.Rows(index).Cells(1)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.Image)
                 Cell.Value = pwImagesOrder(gEditpwImagexOrdersIndex).ImThumbnailPrev
 
                 ' formatname
-                Cell = gridBestellung.Rows(index).Cells(3)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.Format)
                 Cell.Value = pwImagesOrder(gEditpwImagexOrdersIndex).Produkt.Formatname
 
 
-                Cell = gridBestellung.Rows(index).Cells(4)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.NoOfPrints)
                 Cell.Value = pwImagesOrder(gEditpwImagexOrdersIndex).NoOfPrintsPerImage
                 SetAuflösung(Me, index, gEditpwImagexOrdersIndex)
 
@@ -225,7 +225,7 @@ Public Class frmBestelluebersicht
                 ' Column 3 ends up with group, category and format on separate lines, leaving out
                 ' empty parts. For example, "Poster", "" and "20x30" gives "Poster" and "20x30" on
                 ' two lines.
-                Cell = gridBestellung.Rows(index).Cells(3)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.Format)
                 Cell.Value = strProduktText
 
                 CalcGesamtPreis(Me)
@@ -250,7 +250,7 @@ Public Class frmBestelluebersicht
 
         Dim Cell As System.Windows.Forms.DataGridViewCell
         Try
-            Cell = gridBestellung.Rows(index).Cells(0)
+            Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
             Dim Selected As Boolean
             If Cell.Value Then
                 Selected = False
@@ -258,7 +258,7 @@ Public Class frmBestelluebersicht
                 Selected = True
             End If
             For index = 0 To Me.gridBestellung.Rows.Count - 1
-                Cell = gridBestellung.Rows(index).Cells(0)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
                 Cell.Value = Selected
             Next
         Catch ex As Exception
@@ -289,10 +289,10 @@ Public Class frmBestelluebersicht
                 Dim Cell As DataGridViewCell
                 Try
                     For index = 0 To Me.gridBestellung.Rows.Count - 1
-                        Cell = gridBestellung.Rows(index).Cells(0)
+                        Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
 
                         If Cell.Value Then
-                            Cell = gridBestellung.Rows(index).Cells(7)
+                            Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
                             pwImagesOrder(Cell.Value).Produkt.Formatname = ""
                             pwImagesOrder(Cell.Value).Produkt.ProduktID = ""
                             pwImagesOrder(Cell.Value).NoOfPrintsPerImage = 0
@@ -356,7 +356,7 @@ Public Class frmBestelluebersicht
             Try
                 Dim Cell As DataGridViewCell
 
-                Cell = gridBestellung.Rows(aktBGWGridIndex).Cells(1)
+                Cell = gridBestellung.Rows(aktBGWGridIndex).Cells(GridCols.Image)
 
                 Try
                     Dim px, py As Integer
@@ -420,7 +420,7 @@ Public Class frmBestelluebersicht
                 ' Scans from the last handled row for the first image without a thumbnail. When
                 ' none is left, the loop ends and the timer stays stopped.
                 For index = aktBGWGridIndex To Me.gridBestellung.Rows.Count - 1
-                    Cell = gridBestellung.Rows(index).Cells(7)
+                    Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
                     aktPWIndexFromGridIndex = pwImagesOrder(Cell.Value).pwImagesIndex
 
 
@@ -484,22 +484,22 @@ Public Class frmBestelluebersicht
                 FrmAdresse = New FrmAdresse
                 If FrmAdresse.ShowDialog() = DialogResult.OK Then
 
-                    ' Default order number type 10 with the branch ID. For shipping with a shop ID
+                    ' Default shop ID with the branch ID. For shipping with a shop ID
                     ' set, both are replaced. A non-numeric shop ID throws in CLng before the
                     ' branch is changed, so both defaults stay.
-                    Dim OrderNumberType As Long = 10
+                    Dim OrderShopID As Long = ShopID
                     Dim OrderFilialeID As String = classFilialeSettings.GeneralSettings.FilialeID
                     If Handling(0).Versand Then
                         Try
                             If classFilialeSettings.GeneralSettings.VersandShopId.Length > 0 Then
-                                OrderNumberType = CLng(classFilialeSettings.GeneralSettings.VersandShopId)
+                                OrderShopID = CLng(classFilialeSettings.GeneralSettings.VersandShopId)
                                 OrderFilialeID = classFilialeSettings.GeneralSettings.VersandFilialeID
                             End If
                         Catch
 
                         End Try
                     End If
-                    gOrderNumber = GetAuftragsnummer(OrderNumberType, OrderFilialeID, 0)
+                    gOrderNumber = GetAuftragsnummer(OrderShopID, OrderFilialeID, 0)
                     panelProgress.Visible = True
                     ' Without its order file the order is not sent; it stays in the overview.
                     If Not OrderInfo(True, Me.ProgressBar1, True) Then
@@ -643,7 +643,7 @@ Public Class frmBestelluebersicht
                                             codecs1 = New Leadtools.Codecs.RasterCodecs()
                                             image1 = codecs1.Load(pwImages(i).SrcImagePath)
 
-                                            If LeadSaveStamp(image1, ApplicationLocalDataPath & "Order\" & FileName, 5) Then
+                                            If LeadSaveStamp(image1, ApplicationLocalDataPath & "Order\" & FileName, JPGBestQuality) Then
 
 
                                             Else
@@ -723,12 +723,12 @@ Public Class frmBestelluebersicht
             Dim index As Integer
             Dim Cell As DataGridViewCell
             For index = 0 To Me.gridBestellung.Rows.Count - 1
-                Cell = gridBestellung.Rows(index).Cells(0)
+                Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
                 If Cell.Value Then
-                    Cell = gridBestellung.Rows(index).Cells(4)
+                    Cell = gridBestellung.Rows(index).Cells(GridCols.NoOfPrints)
                     Cell.Value = Convert.ToInt32(numAnzahl.Value)
 
-                    Cell = gridBestellung.Rows(index).Cells(7)
+                    Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
                     pwImagesOrder(Cell.Value).NoOfPrintsPerImage = Convert.ToInt32(numAnzahl.Value)
                     SetPreis(Me, index, Cell.Value)
                     iRowsSelected = iRowsSelected + 1
@@ -1097,10 +1097,10 @@ Public Class frmBestelluebersicht
                 For index = 0 To Me.gridBestellung.Rows.Count - 1
 
 
-                    Cell = gridBestellung.Rows(index).Cells(0)
+                    Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
                     If Cell.Value Then
 
-                        Cell = gridBestellung.Rows(index).Cells(7)
+                        Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
 
 
                         If IsNothing(cboFormat.SelectedItem) Then
@@ -1153,26 +1153,26 @@ Public Class frmBestelluebersicht
                             End If
 
 
-                            Cell = gridBestellung.Rows(index).Cells(1)
-                            Cell.Value = pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).ImThumbnailPrev
+                            Cell = gridBestellung.Rows(index).Cells(GridCols.Image)
+                            Cell.Value = pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).ImThumbnailPrev
 
-                            Cell = gridBestellung.Rows(index).Cells(3)
+                            Cell = gridBestellung.Rows(index).Cells(GridCols.Format)
                             Dim strProduktText As String = ""
                             Try
-                                If pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Produktgruppe.Length > 0 Then
-                                    strProduktText = pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Produktgruppe
+                                If pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).Produkt.Produktgruppe.Length > 0 Then
+                                    strProduktText = pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).Produkt.Produktgruppe
                                 End If
-                                If pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Kategorie.Length > 0 Then
+                                If pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).Produkt.Kategorie.Length > 0 Then
                                     If strProduktText.Length > 0 Then
                                         strProduktText = strProduktText & vbNewLine
                                     End If
-                                    strProduktText = strProduktText & pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Kategorie
+                                    strProduktText = strProduktText & pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).Produkt.Kategorie
                                 End If
-                                If pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Formatname.Length > 0 Then
+                                If pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).Produkt.Formatname.Length > 0 Then
                                     If strProduktText.Length > 0 Then
                                         strProduktText = strProduktText & vbNewLine
                                     End If
-                                    strProduktText = strProduktText & pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).Produkt.Formatname
+                                    strProduktText = strProduktText & pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).Produkt.Formatname
                                 End If
 
 
@@ -1224,9 +1224,9 @@ Public Class frmBestelluebersicht
             Dim px, py As Integer
             Try
                 For index = 0 To Me.gridBestellung.Rows.Count - 1
-                    Cell = gridBestellung.Rows(index).Cells(0)
+                    Cell = gridBestellung.Rows(index).Cells(GridCols.Mark)
                     If Cell.Value Then
-                        Cell = gridBestellung.Rows(index).Cells(7)
+                        Cell = gridBestellung.Rows(index).Cells(GridCols.pwIndex)
                         pwImagesOrder(Cell.Value).Fit = chkFit.Checked
                         Try
                             GetWithHeight(pwImagesOrder(Cell.Value).Produkt, px, py)
@@ -1249,8 +1249,8 @@ Public Class frmBestelluebersicht
                             End If
 
 
-                            Cell = gridBestellung.Rows(index).Cells(1)
-                            Cell.Value = pwImagesOrder(gridBestellung.Rows(index).Cells(7).Value).ImThumbnailPrev
+                            Cell = gridBestellung.Rows(index).Cells(GridCols.Image)
+                            Cell.Value = pwImagesOrder(gridBestellung.Rows(index).Cells(GridCols.pwIndex).Value).ImThumbnailPrev
                             iRowsSelected = iRowsSelected + 1
                         Catch ex As Exception
 
