@@ -418,7 +418,7 @@ Public Class frmEditImageProdukt
             gImage.MakeTransparent(Color.White)
             If mPicDim.Image IsNot Nothing Then mPicDim.Image.Dispose()
             mPicDim.Image = mPicDim.BackgroundImage
-            mPicDim.Image = CType(gImage, Bitmap)
+            mPicDim.Image = gImage
             ' The quality hint is refreshed on every redraw, so it follows every drag, nudge and
             ' zoom step.
             CheckQuality()
@@ -432,11 +432,9 @@ Public Class frmEditImageProdukt
         Dim lAusBreite As Integer
         Dim lAusHoehe As Integer
         Dim lRasio As Double
-        Dim lAusRasio As Double
         Dim lImgRasio As Double
         Dim lImgRasioHelp As Double
         Dim lImgRasio2 As Double
-        Dim lmgRasioHelp2 As Double
 
         Try
             ' In Fit mode the zoom and frame are disabled, and the viewer is sized to the whole
@@ -500,8 +498,6 @@ Public Class frmEditImageProdukt
                 lAusHoehe = 0
                 lImgRasio = 0
                 lImgRasioHelp = 0
-
-                lmgRasioHelp2 = 0
 
                 lBildBreite = ltBigThumb.Image.Width
                 lBildHoehe = ltBigThumb.Image.Height
@@ -892,7 +888,6 @@ Public Class frmEditImageProdukt
                 If nd.NodeType = XmlNodeType.Element Then
                     Dim xmlAttributeNames As XmlNamedNodeMap = nd.Attributes
                     Dim Product As String
-                    Dim Kat As String
                     Dim sProduct As String
                     Dim sKat As String
                     Dim sProduktname As String
@@ -955,9 +950,6 @@ Public Class frmEditImageProdukt
             For Each nd As XmlNode In xdocProduktKategorie.SelectNodes("/Produkte/Produkt")
                 If nd.NodeType = XmlNodeType.Element Then
                     Dim xmlAttributeNames As XmlNamedNodeMap = nd.Attributes
-                    Dim Kat As String
-                    Dim Product As String
-                    Dim Produktname As String
                     Dim sKat As String
                     Dim sProduct As String
                     Dim sProduktname As String
@@ -1028,9 +1020,6 @@ Public Class frmEditImageProdukt
             For Each nd As XmlNode In xdocProduktKategorie.SelectNodes("/Produkte/Produkt")
                 If nd.NodeType = XmlNodeType.Element Then
                     Dim xmlAttributeNames As XmlNamedNodeMap = nd.Attributes
-                    Dim Kat As String
-                    Dim Product As String
-                    Dim Produktname As String
                     Dim sKat As String
                     Dim sProduct As String
                     Dim sProduktname As String
@@ -1093,14 +1082,12 @@ Public Class frmEditImageProdukt
     Private Sub cboProduktgruppe_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboProduktgruppe.SelectedIndexChanged
         Try
             'aktuelles Format und Kategorie merken
-            Dim sKategorie As String = ""
             Dim sFormat As String = ""
+            Dim sKategorie As String = ""
 
-            ' sKategorie receives the current format and sFormat the category, and SetFormat below
-            ' is called with them in that sense.
             Try
-                sKategorie = CStr(cboFormat.SelectedItem)
-                sFormat = CStr(cboKategorie.SelectedItem)
+                sFormat = CStr(cboFormat.SelectedItem)
+                sKategorie = CStr(cboKategorie.SelectedItem)
             Catch ex As Exception
             End Try
             If cboProduktgruppe.SelectedItem.Length > 0 Then
@@ -1111,18 +1098,18 @@ Public Class frmEditImageProdukt
                 If cboKategorie.Items.Count = 0 Then
                     cboKategorie.Visible = False
                     lblKategorie.Visible = False
-                    sFormat = ""
+                    sKategorie = ""
                 Else
                     cboKategorie.Visible = True
                     lblKategorie.Visible = True
-                    sFormat = CStr(cboKategorie.SelectedItem)
+                    sKategorie = CStr(cboKategorie.SelectedItem)
                 End If
             End If
-            If IsNothing(sFormat) Then
-                sFormat = CStr(cboKategorie.SelectedItem)
+            If IsNothing(sKategorie) Then
+                sKategorie = CStr(cboKategorie.SelectedItem)
             End If
 
-            SetFormat(CStr(cboProduktgruppe.SelectedItem), sFormat, sKategorie)
+            SetFormat(CStr(cboProduktgruppe.SelectedItem), sKategorie, sFormat)
         Catch ex As Exception
         End Try
 
