@@ -34,7 +34,7 @@ Public Class frmMainAuswahl
             Dim StartInfo As New ProcessStartInfo
             StartInfo.FileName = "start.exe"
 
-            Me.Text = "Foto Service Daldanor Bestellsoftware  10_1.0.17"
+            Me.Text = "Foto Service Daldanor Bestellsoftware  " & constVersion
 
             'RasterSupport Startup (INITIALISIEREN - 1. SCHRITT)
             RasterCodecs.Startup()
@@ -141,7 +141,7 @@ Public Class frmMainAuswahl
 
             ' Index 7 of ImageListIcons is the window icon, so that entry must stay at this
             ' position when the image list is edited.
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(Me.ImageListIcons.Images(7), Bitmap).GetHicon)
+            Me.Icon = System.Drawing.Icon.FromHandle(CType(Me.ImageListIcons.Images(IconFromImageList), Bitmap).GetHicon)
             ProgrammIcon = Me.Icon
 
 
@@ -415,7 +415,6 @@ Public Class frmMainAuswahl
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Try
             Dim MyInfo As New ProcessStartInfo(e.Link.LinkData.ToString)
-            Dim proc As New Process()
             Process.Start(MyInfo)
         Catch ex As Exception
         End Try
@@ -464,9 +463,9 @@ Public Class frmMainAuswahl
 
     Private Sub mnuNeu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNeu.Click
         Try
-            Dim test As String = "Alle Änderungen gehen verloren. Wollen trotzdem fortfahren?"
-            SetClientText(test, "/ClientText/ClientMenu/NewOrderMessage")
-            If MsgBox(test, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+            Dim Meldung As String = "Alle Änderungen gehen verloren. Wollen trotzdem fortfahren?"
+            SetClientText(Meldung, "/ClientText/ClientMenu/NewOrderMessage")
+            If MsgBox(Meldung, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 InitPWImages()
                 ' Hiding the selection first and then the overview always ends with the image
                 ' selection shown and the image menu items disabled.

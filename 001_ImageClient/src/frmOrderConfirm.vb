@@ -276,7 +276,7 @@ Public Class frmOrderConfirm
             IndexCD(0).TotalIndexPrice = IndexCD(0).IndexBasePrice
 
             If IndexPrints > 1 Then
-                NoOfFollowPrints = CDbl(IndexCD(0).FollowIndexPrice * (IndexPrints - 1))
+                NoOfFollowPrints = IndexCD(0).FollowIndexPrice * (IndexPrints - 1)
                 IndexCD(0).TotalIndexPrice = IndexCD(0).TotalIndexPrice + NoOfFollowPrints
             End If
 
@@ -316,8 +316,7 @@ Public Class frmOrderConfirm
             ' The link's data is started as a process, which hands it to the shell's default
             ' handler. Any failure is ignored.
             Dim sInfo As New System.Diagnostics.ProcessStartInfo(e.Link.LinkData.ToString)
-            Dim p As New System.Diagnostics.Process
-            p.Start(sInfo)
+            System.Diagnostics.Process.Start(sInfo)
         Catch ex As Exception
         End Try
     End Sub

@@ -177,14 +177,13 @@ Public Class frmOrders
             ' The current images are replaced, and the form closes with OK, only when a row is
             ' selected and its XML can be read.
             If Me.gridOrders.SelectedRows.Count > 0 Then
-                Dim DeleteCell As DataGridViewCell
+                Dim OrderFileCell As DataGridViewCell
                 ' Column 3 is the hidden OrderFilenName column holding the full path of
                 ' pw_orderinfo.xml; the order folder is its parent directory.
-                DeleteCell = Me.gridOrders.SelectedRows(0).Cells(3)
-                Dim MyFileInfo As New System.IO.FileInfo(CStr(DeleteCell.Value))
+                OrderFileCell = Me.gridOrders.SelectedRows(0).Cells(3)
+                Dim MyFileInfo As New System.IO.FileInfo(CStr(OrderFileCell.Value))
                 If System.IO.Directory.Exists(MyFileInfo.DirectoryName) Then
                     Dim order As New classpwOrders
-                    Dim Message As String = ""
                     If order.ReadPwOrderXml(MyFileInfo.FullName, "") Then
                         InitPWImages()
                         For i As Integer = 0 To order.NoOfOrderImages - 1

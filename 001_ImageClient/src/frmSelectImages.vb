@@ -417,7 +417,7 @@ Public Class frmSelectImages
             ' 500 pixels in either dimension is the lower limit for ordering; CreateThumbnails
             ' marks such images red and cmdSelectAll skips them. Width and Height come from the
             ' header read in CreateThumbnails.
-            If pwImages(i).Height < 500 Or pwImages(i).Width < 500 Then
+            If pwImages(i).Height < MINIMAGESIZE Or pwImages(i).Width < MINIMAGESIZE Then
                 strMsg = "Das Bild hat eine zu geringe Auflösung. Bitte wählen Sie ein anderes aus. Auflösung:"
                 SetClientText(strMsg, "/ClientText/Client/SelectImagesToSmall")
                 MsgBox(strMsg + " (" & pwImages(i).Width & "x" & pwImages(i).Height & ")")
@@ -459,7 +459,6 @@ Public Class frmSelectImages
     ' Click-Event auslösen doupleclick
     Private Sub Thumb_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim index As Integer = sender.name
             Dim i As Integer = sender.Tag
             ShowVollbild(i)
         Catch ex As Exception
@@ -507,7 +506,7 @@ Public Class frmSelectImages
                         info = codecs.GetInformation(pwImages(i).SrcImagePath, True)
                         pwImages(i).Width = info.Width
                         pwImages(i).Height = info.Height
-                        If pwImages(i).Height < 500 Or pwImages(i).Width < 500 Then
+                        If pwImages(i).Height < MINIMAGESIZE Or pwImages(i).Width < MINIMAGESIZE Then
                             strTooltip = " Die Auflösung ist zu gering. Das Bild kann nicht bestellt werden"
                             SetClientText(strTooltip, "/ClientText/Client/SelectImagesToSmall1")
                         End If
@@ -573,7 +572,7 @@ Public Class frmSelectImages
                     mThumbPicBox.Height = mThumbSize
                     mThumbPicBox.BorderStyle = BorderStyle.None
                     ' bei Image, das kleiner als 500 bei der höhe ist, Bildgröße ändern
-                    If pwImages(i).Height < 500 Or pwImages(i).Width < 500 Then
+                    If pwImages(i).Height < MINIMAGESIZE Or pwImages(i).Width < MINIMAGESIZE Then
                         mThumbPicBox.Top = 20
                         mThumbPicBox.Left = 20
                         mThumbPicBox.Width = mThumbSize - 36
@@ -804,7 +803,7 @@ Public Class frmSelectImages
                 ' pwImages holds at most 50000 entries over all folders. Once that is reached the
                 ' function returns -1 without registering the folder; files added before the limit
                 ' stay in pwImages without a directory range.
-                If MaxpwImagesIndex < 50000 Then
+                If MaxpwImagesIndex < MAX_ImagesOrder Then
                     Try
                         lFileinfo = New FileInfo(strName)
                         ' nur neue bilder
@@ -901,7 +900,7 @@ Public Class frmSelectImages
                 ' The check box Tag equals the pwImages index, the same value as the picture box
                 ' Tag.
                 Dim i As Integer = Me.FlowLayoutPanel1.Controls.Item(index).Controls.Item(0).Tag
-                If pwImages(i).Height < 500 Or pwImages(i).Width < 500 Then
+                If pwImages(i).Height < MINIMAGESIZE Or pwImages(i).Width < MINIMAGESIZE Then
                     Continue For
                 End If
                 pwImages(i).Selected = True
@@ -941,7 +940,7 @@ Public Class frmSelectImages
         End Try
     End Sub
     ' Kontextmenu Bild entfernen
-    Private Sub Vollbild_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEntfernen.Click
+    Private Sub mnuEntfernen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEntfernen.Click
         Try
             Dim lSelected As Boolean
             Dim pwImageIndex As Integer
@@ -1227,10 +1226,5 @@ Public Class frmSelectImages
         End Try
     End Sub
     Private Sub cboFormat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFormat.SelectedIndexChanged
-        Try
-
-        Catch ex As Exception
-
-        End Try
     End Sub
 End Class

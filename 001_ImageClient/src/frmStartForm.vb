@@ -2,7 +2,7 @@ Public Class frmStartForm
 
     Private Sub frmStartForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ProgrammIcon
-        Me.Text = "Fotolabor Muster Bestellsoftware  10_1.0.17"
+        Me.Text = "Fotolabor Muster Bestellsoftware  " & constVersion
         SetFormHeader(panelHeader, panelHeaderLogo, lblHeaderLogo, lblHeader)
         panelHeader.Left = (Me.Width - panelHeader.Width) / 2
         Try

@@ -146,9 +146,7 @@ Public Class ftpClientUpload
         Dim i As Integer
         Dim strFileName As String
         Dim fi As FileInfo
-        Dim elapsedTime As TimeSpan
         Dim Url As String
-        Dim strFilesizeResult As String = ""
 
         Try
             Upload2FTP = False
@@ -203,8 +201,6 @@ Public Class ftpClientUpload
                 Upload2FTP = False
             End If
             Me.ProgressBar1.Value = 1
-            Dim EndTime As Date = Now
-            elapsedTime = New TimeSpan(EndTime.Ticks - StartTime.Ticks)
 
 
         Catch ex As Exception
@@ -353,8 +349,6 @@ Public Class ftpClientUpload
         Dim strText As String
         Dim strDirOrder As String
         Dim classPwOrderXml As classpwOrders
-        Dim request As System.Net.FtpWebRequest = CType(Nothing, System.Net.FtpWebRequest)
-        Dim response As System.Net.FtpWebResponse = CType(Nothing, System.Net.FtpWebResponse)
 
         Try
             UpLoadKioskOrder = False
