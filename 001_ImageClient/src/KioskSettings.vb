@@ -32,7 +32,6 @@ Public Class KioskSettings
 
     Public Sub LoadOptions(ByVal filename As String)
 
-        Dim Temp As New KioskSettings
         Dim XMLSerializer As Xml.Serialization.XmlSerializer
         Dim fs As IO.StreamReader
         Dim xtr As Xml.XmlTextReader

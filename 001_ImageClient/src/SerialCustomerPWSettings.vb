@@ -28,8 +28,6 @@ Public Class SerialCustomerPWSettings
     End Function
 
     Public Sub LoadOptions(ByVal filename As String)
-        Dim options As New SerialCustomerPWSettings
-
         OptionsPath = filename
 
         If classCustomerInternalSettings.IsOptionFileExisting(OptionsPath) Then

@@ -190,7 +190,6 @@ Public Class SerialGeneralPWSettings
     ''' </summary>
     Public Sub LoadOptions(ByVal filename As String)
 
-        Dim Temp As New SerialGeneralPWSettings
         Dim XMLSerializer As Xml.Serialization.XmlSerializer
         Dim fs As IO.StreamReader
         Dim xtr As Xml.XmlTextReader

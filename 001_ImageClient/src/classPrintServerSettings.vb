@@ -4,21 +4,17 @@
 ''' </summary>
 Public Class classPrintServerSettings
 
-    Private m_classPrintServerSettings As New classPrintServerGeneral
+    Private m_classPrintServerGeneralSettings As New classPrintServerGeneral
     Private m_PrintServerScreenPosition As New class_PrintServerScreenPosition
     Private m_PrintServerBackprintOptions As New class_PrintServerBackprintOptions
     Private m_PrintServerInternalFlags As New classPrintServerInternalFlags
 
-    ''' <summary>
-    ''' Exposed under a different name than its field m_classPrintServerSettings, so search for
-    ''' both when tracing uses.
-    ''' </summary>
     Public Property classPrintServerGeneralSettings() As classPrintServerGeneral
         Get
-            Return m_classPrintServerSettings
+            Return m_classPrintServerGeneralSettings
         End Get
         Set(ByVal value As classPrintServerGeneral)
-            m_classPrintServerSettings = value
+            m_classPrintServerGeneralSettings = value
         End Set
     End Property
 

@@ -486,13 +486,9 @@ Public Class classpwOrders
 
     Private Function SetAttributes(ByVal node As XmlNode, ByVal Service As Integer, ByVal DirPath As String) As Integer
 
-        Dim ServicetmpID As Integer
         Dim tmpName As String
-        Dim tmpString As String
-        Dim tmpArray() As String
 
 
-        ServicetmpID = Service
         ' Unknown names do nothing here, but ParseXML still visits their children. Elements nested
         ' at any depth are therefore handled.
         tmpName = LCase(node.Name)
@@ -538,7 +534,7 @@ Public Class classpwOrders
         End If
 
 
-        Return ServicetmpID
+        Return Service
 
     End Function
 
@@ -920,7 +916,6 @@ Public Class classpwOrders
             If XmlNodeType.Element = node.NodeType Then
                 rootAttributes = node.Attributes
 
-                Dim mainInfo As Boolean = True
                 For Each attrib In rootAttributes
 
                     st = LCase(attrib.Name)
@@ -1119,8 +1114,6 @@ Public Class classpwOrders
 
             If XmlNodeType.Element = node.NodeType Then
                 rootAttributes = node.Attributes
-                Dim FoundInfo As Boolean = True
-
                 If Me.m_MaxOtherFilesOnCD < MAXORDERIMAGES Then
                     For Each attrib In rootAttributes
                         tmpName = LCase(attrib.Name)

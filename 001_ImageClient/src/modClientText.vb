@@ -13,18 +13,18 @@ Module modClientText
         Try
 
 
-            For Each a In docClientText.SelectNodes(xmlNode & "/Text")
+            For Each textNode In docClientText.SelectNodes(xmlNode & "/Text")
 
-                If a.NodeType = XmlNodeType.Element Then
+                If textNode.NodeType = XmlNodeType.Element Then
 
-                    Dim att As XmlNamedNodeMap = a.Attributes
-                    For Each x In att
+                    Dim att As XmlNamedNodeMap = textNode.Attributes
+                    For Each attr In att
                         Dim value As String
                         Try
 
-                            value = CType(x, XmlNode).Value.ToLower
+                            value = CType(attr, XmlNode).Value.ToLower
                             If value = SelectedLanguage Then
-                                ClientText = a.innertext
+                                ClientText = textNode.innertext
                                 Exit Sub
                             End If
                         Catch

@@ -132,7 +132,7 @@ Module modFTP
             Dim FileInfo As Leadtools.Codecs.CodecsImageInfo
             Dim MaxImageSize, shortSource As Integer
             Dim AspectRatio As Double = 1
-            Dim CountAppend As Integer
+            Dim Qualitätsfaktor As Integer
             Dim ImageResize As Boolean
             Dim ImageRotate As Boolean
             Dim ImageColor As Boolean
@@ -203,7 +203,7 @@ Module modFTP
 
             End If
 
-            CountAppend = 5
+            Qualitätsfaktor = JPGBestQuality
             ' The short side of the image as it now is, after rotation and crop.
             If MyLeadTools.Height < MyLeadTools.Width Then shortSource = MyLeadTools.Height Else shortSource = MyLeadTools.Width
             If ImageResize And shortSource > MaxImageSize Then
@@ -211,14 +211,14 @@ Module modFTP
                 ' 2000x1600 crop with MaxImageSize 1200 gives 0.75 and becomes 1500x1200.
                 AspectRatio = MaxImageSize / shortSource
                 LeadResize(MyLeadTools, MyLeadTools.Width * AspectRatio, MyLeadTools.Height * AspectRatio)
-                CountAppend = 14
+                Qualitätsfaktor = JPGQuality
             End If
 
             ' The output name uses the order slot index, padded to four digits, not the pwImages
             ' index.
             fDest = AppPath & "Order\" & IndexImagesOrder.ToString("0000") & "s.jpg"
 
-            If LeadSaveStamp(MyLeadTools, fDest, CountAppend) Then
+            If LeadSaveStamp(MyLeadTools, fDest, Qualitätsfaktor) Then
                 ' Only the bare file name goes back, for example "0007s.jpg" for order slot 7, and
                 ' not the full path. When the save fails, or on any exception before this line,
                 ' the original InternalFilename is returned instead.
@@ -239,11 +239,6 @@ Exit_Function:
         ftpImageCount = 0
         Try
             ftpOrderDir = ApplicationLocalDataPath & "Order\"
-            Try
-
-            Catch ex As Exception
-
-            End Try
 
 
             ' Resets the buffer. Anything appended before this call is lost.

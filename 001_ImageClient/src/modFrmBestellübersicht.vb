@@ -116,15 +116,13 @@ Module modFrmBestellübersicht
            For i As Integer = 0 To MaxpwImagesIndex - 1
                Dim t As Integer
                Dim Found As Boolean = False
-               Dim y As Boolean
                Try
                    If pwImages(i).HasProduct And pwImages(i).Produkt.ProduktID.Length > 0 Then
                        For t = 0 To maxImagesOrder - 1
                            ' A picture counts as already ordered only if a line has the same
                            ' product ID, the same source picture and the colour value Farbe.
                            If pwImagesOrder(t).Produkt.ProduktID = pwImages(i).Produkt.ProduktID And pwImagesOrder(t).pwImagesIndex = i Then
-                               y = pwImagesOrder(t).FarbWert = FarbWerte.Farbe
-                               If y Then
+                               If pwImagesOrder(t).FarbWert = FarbWerte.Farbe Then
                                    Found = True
                                    Exit For
                                End If
@@ -171,7 +169,7 @@ Module modFrmBestellübersicht
                                Else
                                    Dim codecs As New RasterCodecs
                                    Dim image As RasterImage = codecs.Load(pwImages(i).SrcImagePath)
-                                   If LeadSaveStamp(image, ApplicationLocalDataPath + "Order\" + fName, 5) Then
+                                   If LeadSaveStamp(image, ApplicationLocalDataPath + "Order\" + fName, JPGBestQuality) Then
 
                                    Else
                                        Throw New IO.IOException("LeadSaveStamp " + fName)
@@ -225,47 +223,47 @@ Module modFrmBestellübersicht
            aktBGWGridIndex = 0
            fBestellübersicht.gridBestellung.Rows.Clear()
            Dim i As Integer
-           Dim x As String
-           Dim y As Integer
+           Dim Produkttext As String
+           Dim GridIndex As Integer
            For i = 0 To maxImagesOrder - 1
                If Not pwImagesOrder(i).Deleted Then
 
                    ' Joins group, category and format with line breaks and skips empty parts.
                    ' Each Try lets a missing string drop out without losing the others.
-                   x = ""
+                   Produkttext = ""
                    Try
                        If pwImagesOrder(i).Produkt.Produktgruppe.Length > 0 Then
-                           x = pwImagesOrder(i).Produkt.Produktgruppe
+                           Produkttext = pwImagesOrder(i).Produkt.Produktgruppe
                        End If
                    Catch ex As Exception
                    End Try
                    Try
                        If pwImagesOrder(i).Produkt.Kategorie.Length > 0 Then
-                           If x.Length > 0 Then
-                               x += vbCrLf
+                           If Produkttext.Length > 0 Then
+                               Produkttext += vbCrLf
                            End If
-                           x += pwImagesOrder(i).Produkt.Kategorie
+                           Produkttext += pwImagesOrder(i).Produkt.Kategorie
                        End If
                    Catch ex As Exception
                    End Try
                    Try
                        If pwImagesOrder(i).Produkt.Formatname.Length > 0 Then
-                           If x.Length > 0 Then
-                               x += vbCrLf
+                           If Produkttext.Length > 0 Then
+                               Produkttext += vbCrLf
                            End If
 
-                           x += pwImagesOrder(i).Produkt.Formatname
+                           Produkttext += pwImagesOrder(i).Produkt.Formatname
                        End If
                    Catch ex As Exception
                    End Try
                    ' The price cell starts at "0 €" and SetAuflösung replaces it through
                    ' SetPreis. The last value, i, goes into the pwIndex column.
-                   y = fBestellübersicht.gridBestellung.Rows.Add(False, pwImagesOrder(i).ImThumbnailPrev,
+                   GridIndex = fBestellübersicht.gridBestellung.Rows.Add(False, pwImagesOrder(i).ImThumbnailPrev,
                                                                       pwImages(pwImagesOrder(i).pwImagesIndex).CustomerFilename,
-                                                                      x,
+                                                                      Produkttext,
                                                                       pwImagesOrder(i).NoOfPrintsPerImage,
                                                                       "0 €", "", i)
-                   SetAuflösung(fBestellübersicht, y, i)
+                   SetAuflösung(fBestellübersicht, GridIndex, i)
                End If
            Next
            If fBestellübersicht.gridBestellung.Rows.Count = 0 Then
@@ -345,12 +343,11 @@ Module modFrmBestellübersicht
    End Sub
    Public Sub SetPreis(ByRef fBestellübersicht As frmBestelluebersicht, ByVal GridIndex As Integer, ByVal pwImagesOrderIndex As Integer)
        Try
-           Dim cellprice As DataGridViewCell = fBestellübersicht.gridBestellung.Rows(GridIndex).Cells(GridCols.Format)
            Dim cellprint As DataGridViewCell = fBestellübersicht.gridBestellung.Rows(GridIndex).Cells(GridCols.NoOfPrints)
-           Dim cellprice2 As DataGridViewCell = fBestellübersicht.gridBestellung.Rows(GridIndex).Cells(GridCols.Preis)
+           Dim cellprice As DataGridViewCell = fBestellübersicht.gridBestellung.Rows(GridIndex).Cells(GridCols.Preis)
            ' The print count is read from the grid cell, so the price follows what the row
            ' currently shows.
-           cellprice2.Value = GetCurrency(GetPrice(pwImagesOrder(pwImagesOrderIndex).Produkt.ProduktID, CType(cellprint.Value, Integer)))
+           cellprice.Value = GetCurrency(GetPrice(pwImagesOrder(pwImagesOrderIndex).Produkt.ProduktID, CType(cellprint.Value, Integer)))
 
        Catch ex As Exception
 

@@ -23,9 +23,7 @@ Module modGeneralFunctions
     ''' "###000" pads to at least three digits: 7 gives "007", and 1234 stays "1234".
     ''' </summary>
     Public Function GetInternFileName(ByVal value As Integer) As String
-        Dim strVal As String
-        strVal = Format(value, "###000")
-        Return strVal
+        Return Format(value, "###000")
     End Function
 
     Public Sub SetControlProperties(ByVal SetupControl As Control, ByVal iLeft As Integer, ByVal iTop As Integer, ByVal iWidth As Integer, ByVal iHeight As Integer, ByVal bVisible As Boolean)
@@ -268,7 +266,6 @@ Module modGeneralFunctions
     End Sub
 
     Public Sub Link2Homepage(ByVal URL As String)
-        Dim internet As New Process
         Dim Url1 As String = "http://"
         Url1 = Url1 & URL
 

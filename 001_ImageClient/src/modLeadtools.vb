@@ -276,9 +276,7 @@ Module modLeadtools
             Dim R As Integer
             Dim Ratio As Double
             Dim ThumbRatio As Double
-            Dim _RasterColor As RasterColor
             Dim im As System.Drawing.Image
-            Dim fillcwhite As System.Drawing.Color
             Dim gr As System.Drawing.Graphics
             If iWidth <= 0 Or iHeight <= 0 Then Exit Function
 
@@ -323,10 +321,6 @@ Module modLeadtools
                 End If
 
             End If
-
-            fillcwhite = System.Drawing.Color.White
-            _RasterColor = RasterColor.FromGdiPlusColor(fillcwhite)
-
 
             im = New System.Drawing.Bitmap(I, J)
             gr = Graphics.FromImage(im)
@@ -480,7 +474,6 @@ Module modLeadtools
     ''' Draws a 1-pixel red outline directly onto im; the change is permanent.
     ''' </summary>
     Private Sub ShowCropArea(ByRef im As System.Drawing.Image, ByVal PrintRecArea As Rectangle)
-        Dim BmpDraw1 As New Bitmap(im.Width, im.Height)
         Dim g As Graphics = Graphics.FromImage(im)
         Dim penBox As Pen
         penBox = New Pen(System.Drawing.Color.Red, 1)
@@ -489,7 +482,6 @@ Module modLeadtools
         g.DrawRectangle(penBox, PrintRecArea)
 
         g.Dispose()
-        BmpDraw1.MakeTransparent(System.Drawing.Color.White)
     End Sub
 
 
@@ -690,9 +682,6 @@ Module modLeadtools
     Public Function IsImageJPG(ByRef sfilename As String) As Boolean
         IsImageJPG = True
         Try
-            Dim ltimage As RasterImage
-
-            Dim fnfo As New System.IO.FileInfo(sfilename)
             Dim RasterCodec As New RasterCodecs
 
             Dim imageInfo As CodecsImageInfo

@@ -178,7 +178,7 @@ Module modpwPriceProducts
 
     Public Function GetQuality(ByVal OrderIndex As Integer, ByRef Backcolor As System.Drawing.Color) As String
         Dim i As Integer
-        Dim index As Integer
+        Dim shortSide As Integer
         Dim returnValue As String
 
         returnValue = ""
@@ -187,18 +187,18 @@ Module modpwPriceProducts
                 If ProductDefinition(i, 0).InterneProduktID = pwImagesOrder(OrderIndex).Produkt.ProduktID Then
 
                     If ProductDefinition(i, 0).Quality > 0 Then
-                        index = pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Height
+                        shortSide = pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Height
                         ' The shorter image side is rated. Example with Quality 1800: 3000x2000
                         ' rates QualityText(0), 3000x1200 rates QualityText(1) (above 900), and
                         ' 3000x800 rates QualityText(2).
-                        If pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Width < pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Height Then index = pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Width
+                        If pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Width < pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Height Then shortSide = pwImages(pwImagesOrder(OrderIndex).pwImagesIndex).Width
                         ' An image with no known size returns an empty string, but MaxImageSize is
                         ' still set below.
-                        If index > 0 Then
-                            If index > ProductDefinition(i, 0).Quality Then
+                        If shortSide > 0 Then
+                            If shortSide > ProductDefinition(i, 0).Quality Then
                                 returnValue = QualityText(0)
                             Else
-                                If index > ProductDefinition(i, 0).Quality * 0.5 Then
+                                If shortSide > ProductDefinition(i, 0).Quality * 0.5 Then
                                     returnValue = QualityText(1)
                                 Else
                                     returnValue = QualityText(2)
