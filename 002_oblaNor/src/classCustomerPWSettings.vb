@@ -150,7 +150,6 @@ Public Class SerialCustomerPWSettings
     ''' written from the current shared instance instead.
     ''' </summary>
     Public Sub LoadOptions(ByVal filename As String)
-        Dim tempSettings As New SerialCustomerPWSettings
         OptionsPath = filename
         Dim serializer As XmlSerializer
         Dim fileReader As StreamReader

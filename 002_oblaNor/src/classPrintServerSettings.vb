@@ -47,8 +47,6 @@ Public Class classPrintServerSettingsSerialize
     End Sub
     Public Sub LoadOptions(ByVal filename As String)
         Try
-            Dim generalprogsettings As New classPrintServerSettingsSerialize()
-
             OptionsPath = filename
 
             ' A missing file is not an error: nothing is read and the defaults remain.

@@ -15,8 +15,6 @@ Module modDataBase
         Dim VersionString As String = ""
         Try
             Dim xSql = "SELECT * FROM shop WHERE ShopID='" & ShopID & "' "
-            Dim myConnection As New MySqlConnection(myConnectionString)
-            Dim myCommand As New MySqlCommand(xSql, myConnection)
             Using connection As New MySqlConnection(myConnectionString)
                 Dim command = New MySqlCommand(xSql, connection)
                 connection.Open()
@@ -38,8 +36,6 @@ Module modDataBase
         Dim AllesOK As Boolean = False
         Try
             Dim xSql = "SELECT * FROM Filialen WHERE ShopID='" & ShopID & "' "
-            Dim myConnection As New MySqlConnection(myConnectionString)
-            Dim myCommand As New MySqlCommand(xSql, myConnection)
             Using connection As New MySqlConnection(myConnectionString)
                 Dim command = New MySqlCommand(xSql, connection)
                 connection.Open()
@@ -75,61 +71,59 @@ Module modDataBase
             Sql = "SELECT * FROM filialen Where ShopID=" & ShopId & " and FilialeID=@FilialeID"
 
             Using connection As New MySqlConnection(myConnectionString)
-                Using connection2 As New MySqlConnection(myConnectionString)
-                    Dim command = New MySqlCommand(Sql, connection)
-                    command.Parameters.AddWithValue("@FilialeID", If(Filiale, ""))
-                    connection.Open()
-                    Using reader = command.ExecuteReader()
-                        While reader.Read
-                            classFilialeSettings.GeneralSettings.eMail = reader("eMail").ToString
-                            classFilialeSettings.GeneralSettings.FilialeID = reader("FilialeID").ToString
-                            classFilialeSettings.GeneralSettings.Firma = reader("Firma").ToString
-                            ' Each free-text column is read in its own Try. If one is missing or
-                            ' fails, that field keeps its previous value and the rest of the row
-                            ' is still saved.
-                            Try
-                                classFilialeSettings.GeneralSettings.FreierText1 = reader("FreierText1").ToString
-                            Catch ex As Exception
-                            End Try
-                            Try
-                                classFilialeSettings.GeneralSettings.FreierText2 = reader("FreierText2").ToString
-                            Catch ex As Exception
-                            End Try
-                            Try
-                                classFilialeSettings.GeneralSettings.FreierText3 = reader("FreierText3").ToString
-                            Catch ex As Exception
-                            End Try
-                            classFilialeSettings.GeneralSettings.Land = reader("Land").ToString
-                            classFilialeSettings.GeneralSettings.Name = reader("Name").ToString
-                            classFilialeSettings.GeneralSettings.Name1 = reader("Name1").ToString
-                            classFilialeSettings.GeneralSettings.Ort = reader("Ort").ToString
-                            classFilialeSettings.GeneralSettings.PLZ = reader("PLZ").ToString
-                            classFilialeSettings.GeneralSettings.ShopID = reader("ShopID").ToString
-                            classFilialeSettings.GeneralSettings.Strasse = reader("Strasse").ToString
-                            classFilialeSettings.GeneralSettings.Telefon = reader("Telefon").ToString
-                            classFilialeSettings.GeneralSettings.Web = reader("Web").ToString
-                            classFilialeSettings.GeneralSettings.InvoiceXML = reader("InvoiceXML").ToString
+                Dim command = New MySqlCommand(Sql, connection)
+                command.Parameters.AddWithValue("@FilialeID", If(Filiale, ""))
+                connection.Open()
+                Using reader = command.ExecuteReader()
+                    While reader.Read
+                        classFilialeSettings.GeneralSettings.eMail = reader("eMail").ToString
+                        classFilialeSettings.GeneralSettings.FilialeID = reader("FilialeID").ToString
+                        classFilialeSettings.GeneralSettings.Firma = reader("Firma").ToString
+                        ' Each free-text column is read in its own Try. If one is missing or
+                        ' fails, that field keeps its previous value and the rest of the row
+                        ' is still saved.
+                        Try
+                            classFilialeSettings.GeneralSettings.FreierText1 = reader("FreierText1").ToString
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            classFilialeSettings.GeneralSettings.FreierText2 = reader("FreierText2").ToString
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            classFilialeSettings.GeneralSettings.FreierText3 = reader("FreierText3").ToString
+                        Catch ex As Exception
+                        End Try
+                        classFilialeSettings.GeneralSettings.Land = reader("Land").ToString
+                        classFilialeSettings.GeneralSettings.Name = reader("Name").ToString
+                        classFilialeSettings.GeneralSettings.Name1 = reader("Name1").ToString
+                        classFilialeSettings.GeneralSettings.Ort = reader("Ort").ToString
+                        classFilialeSettings.GeneralSettings.PLZ = reader("PLZ").ToString
+                        classFilialeSettings.GeneralSettings.ShopID = reader("ShopID").ToString
+                        classFilialeSettings.GeneralSettings.Strasse = reader("Strasse").ToString
+                        classFilialeSettings.GeneralSettings.Telefon = reader("Telefon").ToString
+                        classFilialeSettings.GeneralSettings.Web = reader("Web").ToString
+                        classFilialeSettings.GeneralSettings.InvoiceXML = reader("InvoiceXML").ToString
 
-                            classFilialeSettings.GeneralSettings.BoxID = reader("BoxID").ToString
-                            classFilialeSettings.GeneralSettings.Abholtext = reader("Abholtext").ToString
-                            classFilialeSettings.GeneralSettings.Hinweistext = reader("Hinweistext").ToString
-                            classFilialeSettings.GeneralSettings.Vat = reader("Vat")
-                            classFilialeSettings.GeneralSettings.AutomatischeBildverbesserung = reader("AutomatischeBildverbesserung")
-                            classFilialeSettings.GeneralSettings.Postversand = reader("Postversand")
-                            classFilialeSettings.GeneralSettings.VersandkostenDefaultBetrag = reader("VersandkostenDefaultBetrag")
-                            classFilialeSettings.GeneralSettings.VersandShopId = reader("VersandShopId").ToString
-                            classFilialeSettings.GeneralSettings.VersandFilialeID = reader("VersandFilialeID").ToString
-                            classFilialeSettings.GeneralSettings.RabattErstbestellung = reader("RabattErstbestellung")
-                            classFilialeSettings.GeneralSettings.RabattHinweistext = reader("RabattHinweistext").ToString
-                            classFilialeSettings.GeneralSettings.AktionText = reader("AktionText").ToString
+                        classFilialeSettings.GeneralSettings.BoxID = reader("BoxID").ToString
+                        classFilialeSettings.GeneralSettings.Abholtext = reader("Abholtext").ToString
+                        classFilialeSettings.GeneralSettings.Hinweistext = reader("Hinweistext").ToString
+                        classFilialeSettings.GeneralSettings.Vat = reader("Vat")
+                        classFilialeSettings.GeneralSettings.AutomatischeBildverbesserung = reader("AutomatischeBildverbesserung")
+                        classFilialeSettings.GeneralSettings.Postversand = reader("Postversand")
+                        classFilialeSettings.GeneralSettings.VersandkostenDefaultBetrag = reader("VersandkostenDefaultBetrag")
+                        classFilialeSettings.GeneralSettings.VersandShopId = reader("VersandShopId").ToString
+                        classFilialeSettings.GeneralSettings.VersandFilialeID = reader("VersandFilialeID").ToString
+                        classFilialeSettings.GeneralSettings.RabattErstbestellung = reader("RabattErstbestellung")
+                        classFilialeSettings.GeneralSettings.RabattHinweistext = reader("RabattHinweistext").ToString
+                        classFilialeSettings.GeneralSettings.AktionText = reader("AktionText").ToString
 
-                            ' The file is saved from the first matching row and the loop exits.
-                            ' With no matching row nothing is saved, and the shared settings keep
-                            ' whatever values they already had.
-                            classFilialeSettings.SaveOptions(xmlMaschineFilialFileName)
-                            Exit While
-                        End While
-                    End Using
+                        ' The file is saved from the first matching row and the loop exits.
+                        ' With no matching row nothing is saved, and the shared settings keep
+                        ' whatever values they already had.
+                        classFilialeSettings.SaveOptions(xmlMaschineFilialFileName)
+                        Exit While
+                    End While
                 End Using
             End Using
 
@@ -450,9 +444,7 @@ Module modDataBase
         Try
             ' Only the first matching FilialeID is returned. The result is an empty string when
             ' nothing matches or any error occurs, since errors are swallowed.
-            Dim xSql = "SELECT * FROM Filialen WHERE ShopID='" & 10 & "' AND PrintServerMachineID=@MaschineID"
-            Dim myConnection As New MySqlConnection(myConnectionString)
-            Dim myCommand As New MySqlCommand(xSql, myConnection)
+            Dim xSql = "SELECT * FROM Filialen WHERE ShopID='" & ShopID & "' AND PrintServerMachineID=@MaschineID"
             Using connection As New MySqlConnection(myConnectionString)
                 Dim command = New MySqlCommand(xSql, connection)
                 command.Parameters.AddWithValue("@MaschineID", If(gMaschineID, ""))
@@ -509,9 +501,7 @@ Module modDataBase
             ProduktExists = False
             ' The result is True if at least one row matches. Any error is swallowed and reported
             ' as False.
-            xSql = "SELECT * FROM produkte Where ShopID=" & 10 & " and FilialeID='Renrotra' and Service='" & Service.ToString & "' and Produktname=@Produktname"
-            Dim myConnection As New MySqlConnection(myConnectionString)
-            Dim myCommand As New MySqlCommand(xSql, myConnection)
+            xSql = "SELECT * FROM produkte Where ShopID=" & ShopID & " and FilialeID='Renrotra' and Service='" & Service.ToString & "' and Produktname=@Produktname"
             Using connection As New MySqlConnection(myConnectionString)
                 Dim command = New MySqlCommand(xSql, connection)
                 command.Parameters.AddWithValue("@Produktname", If(Produktname, ""))

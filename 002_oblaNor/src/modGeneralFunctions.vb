@@ -298,7 +298,6 @@ Module modGeneralFunctions
 #Region "Web links"
 
     Public Sub Link2Homepage(ByVal URL As String)
-        Dim foo As New Process
         Try
             System.Diagnostics.Process.Start("http://" & URL)
         Catch Ex As Exception

@@ -11,7 +11,7 @@ Module modGlobals
     Public Const Programm As String = "pwStartBilderOffline Musterladen Beispielstadt"
     Public Const ShopID As Long = 10
     Public Const constFilialeID As String = "Musterfiliale"
-    Public gBackcolor As Color = Color.FromArgb(255, 255, 255, 255)
+    Public gBackcolor As Color = Color.White
     Public gTextColor As Color = Color.Black
     Public gTextFeldColor As Color = Color.White
 

@@ -28,11 +28,10 @@ Module modLeadtools
 
     Public Sub ColorIntensityBalanceTest(ByVal image As Leadtools.RasterImage, ByVal corrSepia As Boolean, ByVal BlackWhite As Boolean)
         Try
-            Dim cmdhorwht As New ColorIntensityBalanceCommand()
+            Dim cmdColorIntensityBalance As New ColorIntensityBalanceCommand()
             Dim color As New ColorIntensityBalanceCommandData()
             Dim color1 As New ColorIntensityBalanceCommandData()
             Dim color2 As New ColorIntensityBalanceCommandData()
-            Dim cmdSat As New ChangeSaturationCommand()
             Dim cmdbw As New ChangeIntensityCommand()
             Dim cmdco As New ChangeContrastCommand()
             Dim cmdg As GrayscaleCommand
@@ -43,13 +42,13 @@ Module modLeadtools
                 cmdg.BitsPerPixel = 8
                 cmdg.Run(image)
 
-                Dim cStemp As New ColorResolutionCommand()
-                cStemp.BitsPerPixel = 24
-                cStemp.DitheringMethod = RasterDitheringMethod.None
-                cStemp.PaletteFlags = ColorResolutionCommandPaletteFlags.None
-                cStemp.Mode = ColorResolutionCommandMode.InPlace
-                cStemp.Order = RasterByteOrder.Bgr
-                cStemp.Run(image)
+                Dim cmdColorResolution As New ColorResolutionCommand()
+                cmdColorResolution.BitsPerPixel = 24
+                cmdColorResolution.DitheringMethod = RasterDitheringMethod.None
+                cmdColorResolution.PaletteFlags = ColorResolutionCommandPaletteFlags.None
+                cmdColorResolution.Mode = ColorResolutionCommandMode.InPlace
+                cmdColorResolution.Order = RasterByteOrder.Bgr
+                cmdColorResolution.Run(image)
 
             End If
             If (corrSepia = True) Then
@@ -86,12 +85,12 @@ Module modLeadtools
                     End Try
                 End If
                 Try
-                    cmdhorwht.Shadows = color
-                    cmdhorwht.MidTone = color1
-                    cmdhorwht.HighLight = color2
-                    cmdhorwht.Luminance = False
+                    cmdColorIntensityBalance.Shadows = color
+                    cmdColorIntensityBalance.MidTone = color1
+                    cmdColorIntensityBalance.HighLight = color2
+                    cmdColorIntensityBalance.Luminance = False
 
-                    cmdhorwht.Run(image)
+                    cmdColorIntensityBalance.Run(image)
                 Catch ex As Exception
 
                 End Try
